@@ -1,0 +1,97 @@
+Partial Public Class frmВводЛлот
+    Inherits System.Windows.Forms.Form
+    '  ПРЕДНАЗНАЧЕНИЕ - форма создания лотов ЛПУ
+    ' ********************************************************************************
+
+    Friend WithEvents dtGrid As System.Windows.Forms.DataGridView
+    Friend WithEvents cmbox_Ed As System.Windows.Forms.ComboBox
+
+    Private Sub m_ПочиститьСтолбцыНеИспольз()
+        ' почистить столбцы (0) в строках, где они не используются
+        Try
+            If IsNothing(cmbox_Ed.SelectedItem) Then Exit Sub
+
+            ' "За единицу" selects the "_лот" columns and any other item the "_ед" ones; a column
+            ' name missing from the grid throws and is reported by the message box below.
+            Dim eд As String = IIf(cmbox_Ed.SelectedItem.ToString = "За единицу", "лот", "ед") 'лотах или гектарах
+
+            For i = 0 To dtGrid.Rows.Count - 1
+                ' This loop variable hides the module-level connection cn.
+                For Each cn As String In {"Цена_нач_ставка_" & eд, _
+                                "Цена_начальная_" & eд, "Цена_аукциона_" & eд}
+                    dtGrid.Rows(i).Cells(cn).Value = 0.0
+                Next
+            Next
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Ошибки")
+        End Try
+    End Sub
+    Private Sub txtbox_NumLot_Leave(sender As Object, e As EventArgs)  'номер лота
+        If Trim(sender.Text) <> String.Empty Then
+            If Trim(sender.Text) <> String.Empty Then
+                ' Val reads only the leading number, so "12abc" counts as 12; focus goes back to
+                ' the box while the value exceeds 32766.
+                If Val(sender.Text) > 32766 Then
+                    MsgBox("Номер лота не должен превышать 32766", MsgBoxStyle.Exclamation, "Ошибка ввода")
+                    sender.Focus()
+                End If
+            End If
+        End If
+    End Sub
+    Private Sub dtGrid_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs)
+        ' Columns 0–7 are not checked; empty cells and the new row pass without parsing.
+        If e.ColumnIndex > 7 Then      ' с 8-го столбца и дальше идут числовые значения
+            dtGrid.Rows(e.RowIndex).ErrorText = ""
+            Dim newInteger As Decimal = 0
+            If e.FormattedValue.ToString() = "" Then
+                Return
+            ElseIf dtGrid.Rows(e.RowIndex).IsNewRow Then
+                Exit Sub
+            End If
+
+            If Not Decimal.TryParse(e.FormattedValue.ToString(), newInteger) _
+                Or newInteger < 0 Then
+                ' Cancelling keeps the user in the cell until the value parses; CellEndEdit clears
+                ' the row error text again.
+                e.Cancel = True
+                dtGrid.Rows(e.RowIndex).ErrorText = "Значение должно быть неотрицательным числом"
+                MsgBox("Значение должно быть неотрицательным числом", MsgBoxStyle.Exclamation, "Ошибка ввода")
+            End If
+        End If
+
+    End Sub
+
+    Private Sub dtGrid_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs)
+        ' вкладка ОбработатьЛот
+        dtGrid.Rows(e.RowIndex).ErrorText = String.Empty
+    End Sub
+    Private Sub dtGrid_RowPostPaint(ByVal sender As Object, _
+    ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs)
+
+        ' если строка выделена
+        If dtGrid.Rows(e.RowIndex).Selected Then
+            ' то настраиваем цвет фона выделения вручную, все 
+            ' строки перебираются
+
+            For Each row As DataGridViewRow In dtGrid.Rows
+                For i As Integer = 0 To dtGrid.Columns.Count - 1
+                    ' Silver cells and the first 8 columns show a slate-gray selection; other
+                    ' cells stay white when selected.
+                    If row.Cells(i).Style.BackColor = Color.Silver Or i < 8 Then
+                        row.Cells(i).Style.SelectionBackColor = Color.SlateGray
+                    Else
+                        row.Cells(i).Style.SelectionBackColor = Color.White
+                    End If
+                Next
+            Next
+        End If
+    End Sub
+
+    Private Sub frmВводЛлот_FormClosed(ByVal sender As Object, _
+    ByVal e As System.Windows.Forms.FormClosedEventArgs) _
+    Handles Me.FormClosed
+        ' parent_ must be assigned before the form closes, otherwise this call fails.
+        parent_.Show()
+    End Sub
+
+End Class

@@ -1,0 +1,263 @@
+Imports System.Data.OleDb
+
+Public Class frmSqrLesn
+
+    Public SqrS1 As Decimal = 0
+    Public SqrS2 As Decimal = 0
+
+    'Режим формы ввода/редактирования: new - создание новой записи, edit - редактирование
+    Private modeS_ As String = ""
+    ''' <summary>
+    ''' The load handler overwrites this with the result of n_modeS, so a value set before showing
+    ''' the form does not last.
+    ''' </summary>
+    Property modeS() As String
+        Get
+            Return modeS_
+        End Get
+        Set(ByVal value As String)
+            modeS_ = value
+        End Set
+    End Property
+
+    Private Sub frmSqrLesn_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Try
+            'Обновное поле признака субЛесн - не основное (если null то основное)
+            m_ОбновлениеСписковСубЛесн(Me.cmb_Лесничество, "")
+
+            ' Must run after the combo is filled, because the lookup uses its SelectedValue. It
+            ' also loads SqrS1 and SqrS2, which are copied into the boxes just below.
+            modeS_ = Me.n_modeS()
+            Me.Text = appProject & Version & " - " & IIf(modeS_ = "new", "Ввод площади", "Редактирование площади")
+            Me.lblCaption.Text = IIf(modeS_ = "new", "Ввод площади", "Редактирование площади")
+
+            Me.txtbox_Sqr_1.Text = SqrS1
+            Me.txtbox_Sqr_2.Text = SqrS2
+
+        Catch ex As Exception
+            ' If loading fails, the form is disposed and control goes back to the main form.
+            Me.Dispose()
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Ошибка")
+            frmГлавная.Show()
+        Finally
+            Me.Cursor = Cursors.Default
+        End Try
+    End Sub
+
+    Private Function n_modeS() As String
+        Dim sqlSelect As String = ""
+
+        sqlSelect = "SELECT Данные_18ГЛР_1_ПлощадьЛесн.ПлощадьЛУ, Данные_18ГЛР_1_ПлощадьЛесн.ПлощадьНеЛУ " &
+                    "FROM Данные_18ГЛР_1_ПлощадьЛесн " &
+                    "WHERE (((Данные_18ГЛР_1_ПлощадьЛесн.КодСубъектаРФ)=?) AND " &
+                            "((Данные_18ГЛР_1_ПлощадьЛесн.КодЛесничества)=?));"
+        Dim oleCmd As New OleDbCommand
+
+        Using cnB As New OleDbConnection(String.Format(strConnBD, strBD))
+
+            cnB.Open()
+            oleCmd.Connection = cnB
+
+            Using adapter As New OleDbDataAdapter(sqlSelect, cnB)
+                adapter.SelectCommand.Parameters.AddWithValue("КодСубъектаРФ", Convert.ToString(codeSub))
+                adapter.SelectCommand.Parameters.AddWithValue("КодЛесничества", Convert.ToString(Me.cmb_Лесничество.SelectedValue()))
+                Dim dt As New DataTable("ПлощадьЛесничества")
+                adapter.Fill(dt)
+
+                ' With no row, SqrS1 and SqrS2 keep whatever values they already had.
+                If dt.Rows.Count = 0 Then Return "new"
+                ' TryParse leaves 0 when a stored field is empty or null.
+                Decimal.TryParse(dt.Rows(0).Item(0).ToString, SqrS1)
+                Decimal.TryParse(dt.Rows(0).Item(1).ToString, SqrS2)
+                Return "edit"
+            End Using
+
+        End Using
+
+    End Function
+
+    Private Sub btn_Закрыть_Click(sender As Object, e As EventArgs)
+        Me.Close()
+    End Sub
+
+#Region "ffff"
+
+    Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
+        Me.Close()
+    End Sub
+
+    ''' <summary>
+    ''' Runs on every close, including after a successful save, so the main form always reappears.
+    ''' </summary>
+    Private Sub frmSqrLesn_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+        frmSqr_ = Nothing
+        frmГлавная.Show()
+    End Sub
+
+    Private Sub TextBox1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtbox_Sqr_1.KeyPress, txtbox_Sqr_2.KeyPress
+        'Only math characters
+        If (Asc(e.KeyChar) <> 44 AndAlso Asc(e.KeyChar) <> 13 AndAlso Asc(e.KeyChar) <> 8 AndAlso Not IsNumeric(e.KeyChar)) Then
+            e.Handled = True
+        End If
+        'And only one decimal
+        Dim txtBox As String = sender.Text
+        Dim flo As Decimal = 0
+        If (sender.Text <> "") Then
+            flo = CDec(sender.Text) - Int(CDec(sender.Text))
+        End If
+        ' The check is on the fraction's text. For 12,3456 the fraction 0,3456 is 6 characters, so
+        ' after that every key except Backspace is swallowed.
+        If Len(Trim(CStr(flo))) >= 6 And e.KeyChar <> "{DEL}" And (Len(Trim(CStr(flo))) >= 6 And e.KeyChar <> vbBack) Then
+            e.Handled = True
+        End If
+    End Sub
+
+    Private Sub btn_Save_Click(sender As Object, e As EventArgs) Handles btn_Save.Click
+        Dim sErr As String = Me.m_Save()
+        If sErr = "" Then
+            Me.Close()
+        Else
+            MsgBox("В введенных данных ошибка: " & sErr & vbCrLf & vbCrLf & "Невозможно сохранить объект лесоустройства!", MsgBoxStyle.Exclamation, "Ошибка")
+        End If
+    End Sub
+
+    Private Function m_Save() As String
+        Dim sWhere As String = "WHERE КодСубъектаРФ=? AND КодЛесничества=?  "
+        Dim sqlInsert As String = "INSERT INTO Данные_18ГЛР_1_ПлощадьЛесн " &
+                                    "(КодСубъектаРФ, КодЛесничества, ПлощадьЛУ, ПлощадьНеЛУ) " &
+                                    "VALUES(?, ?, {0}, {1})"
+        Dim sqlUpdate As String = "UPDATE Данные_18ГЛР_1_ПлощадьЛесн " &
+                                    "SET ПлощадьЛУ={0}, ПлощадьНеЛУ={1} " & sWhere
+        Dim sqlSelect As String = "SELECT Count(*) " &
+                                    "FROM Данные_18ГЛР_1_ПлощадьЛесн " & sWhere
+        Try
+            ' Empty boxes are rejected before any connection is opened.
+            If txtbox_Sqr_1.Text.ToString = "" Or txtbox_Sqr_2.Text.ToString = "" Then
+                Return "Не введена площадь!"
+            End If
+
+            Using cnB As New OleDbConnection(String.Format(strConnBD, strBD))  'Открываем Соединение
+                cnB.Open()
+                ' The count and the write share one transaction. Any failure rolls both back and
+                ' returns the message instead of throwing.
+                Dim cmd As OleDbTransaction = cnB.BeginTransaction(System.Data.IsolationLevel.ReadCommitted)
+                Dim oleCmd As New OleDbCommand
+                oleCmd.Connection = cnB
+                oleCmd.Transaction = cmd
+                ' Both SQL texts have exactly two ? marks, subject then district, so these must be
+                ' added in this order.
+                oleCmd.Parameters.AddWithValue("КодСубъектаРФ", Convert.ToString(codeSub))
+                oleCmd.Parameters.AddWithValue("КодЛесничества", Convert.ToString(Me.cmb_Лесничество.SelectedValue))
+                Try
+                    oleCmd.CommandText = sqlSelect
+                    Dim cntRec As Integer = oleCmd.ExecuteScalar
+
+                    If cntRec > 0 Then
+                        ' Amounts go into the SQL text rather than parameters. They are rounded to
+                        ' 4 places and any comma becomes a dot, so 12,34567 is written as 12.3457.
+                        ' The two codes added above bind by position to the two ? marks that
+                        ' remain in both the UPDATE and the INSERT.
+                        oleCmd.CommandText = String.Format(sqlUpdate,
+                                                            Replace(Math.Round(CDec(txtbox_Sqr_1.Text.ToString), 4), ",", "."),
+                                                            Replace(Math.Round(CDec(txtbox_Sqr_2.Text.ToString), 4), ",", "."))
+                    Else
+                        oleCmd.CommandText = String.Format(sqlInsert,
+                                                            Replace(Math.Round(CDec(txtbox_Sqr_1.Text.ToString), 4), ",", "."),
+                                                            Replace(Math.Round(CDec(txtbox_Sqr_2.Text.ToString), 4), ",", "."))
+                    End If
+
+                    oleCmd.ExecuteNonQuery()
+                    cmd.Commit()
+
+                Catch ex As Exception
+                    cmd.Rollback()
+                    Return "Ошибка при обновлении данных: " & vbCrLf & ex.Message.ToString
+                Finally
+                End Try
+            End Using
+
+            ' An empty string means success; only then does the Save button close the form.
+            Return ""
+
+        Catch ex As Exception
+            Return ex.Message.ToString
+        End Try
+    End Function
+
+    Private Sub cmb_Лесничество_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmb_Лесничество.SelectedIndexChanged
+
+        Dim sWhere As String = "WHERE КодСубъектаРФ=? AND КодЛесничества=?  "
+        Dim sqlSelect As String = "SELECT Данные_18ГЛР_1_ПлощадьЛесн.ПлощадьЛУ, " &
+                                   "Данные_18ГЛР_1_ПлощадьЛесн.ПлощадьНеЛУ, " &
+                                   "Данные_18ГЛР_1_ПлощадьЛесн.КодСубъектаРФ, " &
+                                   "Данные_18ГЛР_1_ПлощадьЛесн.КодЛесничества " &
+                                   "FROM Данные_18ГЛР_1_ПлощадьЛесн " & sWhere
+        Dim sqlCount As String = "SELECT Count(*) FROM Данные_18ГЛР_1_ПлощадьЛесн " & sWhere
+
+        Dim Лесничество As String = ""
+
+        ' When the item's second column is "00", the code stays empty and the lookup searches for
+        ' an empty district code.
+        If Me.cmb_Лесничество.SelectedItem(1).ToString <> "00" Then
+            Лесничество = Me.cmb_Лесничество.SelectedItem(1).ToString
+        End If
+
+        Using cnB As New OleDbConnection(String.Format(strConnBD, strBD))  'Открываем Соединение
+            cnB.Open()
+            Dim oleCmd As New OleDbCommand
+            oleCmd.Connection = cnB
+            Try
+                ' Reset first, so a district with no record shows 0 in both boxes.
+                SqrS1 = 0
+                SqrS2 = 0
+
+                oleCmd.Parameters.AddWithValue("КодСубъектаРФ", Convert.ToString(Параметры.codeSub))
+                oleCmd.Parameters.AddWithValue("КодЛесничества", Лесничество)
+                oleCmd.CommandText = sqlCount
+                Dim cntRec As Integer = oleCmd.ExecuteScalar
+
+                If cntRec > 0 Then
+                    'Создание курсора
+                    oleCmd.CommandText = sqlSelect
+
+                    Dim r As OleDbDataReader = oleCmd.ExecuteReader()
+                    If r.HasRows Then
+                        ' If several rows match, the last one read wins.
+                        While (r.Read())
+                            SqrS1 = r(0)
+                            SqrS2 = r(1)
+                        End While
+                    End If
+
+                End If
+
+                Me.txtbox_Sqr_1.Text = SqrS1
+                Me.txtbox_Sqr_2.Text = SqrS2
+
+            Catch ex As Exception
+            Finally
+                cnB.Close()
+            End Try
+        End Using
+
+    End Sub
+
+    Private Sub txtbox_Sqr_1_TextChanged(sender As Object, e As EventArgs) Handles txtbox_Sqr_1.TextChanged, txtbox_Sqr_2.TextChanged
+        Dim Sqr_1 As Decimal = 0
+        Dim Sqr_2 As Decimal = 0
+
+        ' A non-numeric or zero box counts as 0. For example, 100 and 25,5 give a total of 125,5.
+        If IsNumeric(Me.txtbox_Sqr_1.Text.ToString) AndAlso CDec(Me.txtbox_Sqr_1.Text.ToString) <> "0" Then
+            Decimal.TryParse(Me.txtbox_Sqr_1.Text.ToString, Sqr_1)
+        End If
+
+        If IsNumeric(Me.txtbox_Sqr_2.Text.ToString) AndAlso CDec(Me.txtbox_Sqr_2.Text.ToString) <> "0" Then
+            Decimal.TryParse(Me.txtbox_Sqr_2.Text.ToString, Sqr_2)
+        End If
+
+        Me.txtbox_Sqr.Text = Sqr_1 + Sqr_2
+    End Sub
+
+#End Region
+
+End Class

@@ -1,0 +1,44 @@
+Imports System.IO
+
+Public Class frmИмпорт
+
+    Private Sub frmИмпорт_Load(sender As Object, e As EventArgs) Handles Me.Load
+
+        ' EnumerateFiles throws if the Загрузка folder under the startup path does not exist.
+        Dim files = From file In
+                 Directory.EnumerateFiles(Application.StartupPath & "\Загрузка")
+                     Select file
+        ' EndsWith here is case-sensitive, so files ending in upper-case .MDB or .DAT are not
+        ' listed.
+        Dim fileList = (From file In files
+                           Where file.ToString.EndsWith(".mdb") Or file.ToString.EndsWith(".dat") Select file).ToList
+
+        txtbox_NamePath.Text = "\Загрузка"
+        For Each filename As String In fileList
+            lstbox_Files.Items.Add(" " & Path.GetFileName(filename))
+        Next
+
+        Me.Text = Параметры.appProject & Параметры.Version & " - Импорт"
+    End Sub
+
+    Private Sub btn_Импорт_Click(sender As Object, e As EventArgs) Handles btn_Импорт.Click
+        Cursor = Cursors.WaitCursor
+        Импорт(Me, Параметры.codeSub, Параметры.codeLes, lstbox_Files)
+        Cursor = Cursors.Default
+        Close()
+    End Sub
+
+    Private Sub btn_Выход_Click(sender As Object, e As EventArgs) Handles btn_Выход.Click
+        Close()
+    End Sub
+
+    Private Sub lstbox_Files_DrawItem(sender As Object, e As DrawItemEventArgs) Handles lstbox_Files.DrawItem
+
+    End Sub
+
+    Private Sub frmИмпорт_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        ' Runs on every close, after an import as well as after Закрыть.
+        m_ПочиститьОбновить("ЧистПустАукц")
+    End Sub
+
+End Class
