@@ -63,4 +63,6 @@ Module Параметры
 
     Public tmp_Год As String = "2023"
 
+    Public frmSqr_ As frmSqrLesn  ' открытая форма площадей лесничества
+
 End Module

@@ -389,7 +389,7 @@ Module m_Functions
     ''' "#M/d/yyyy#".
     ''' </summary>
     Public Function convertDate(ByVal curDate As String) As String
-        Return $"#{Month(curDate)}/{Day(curDate)}/{Year(curDate)}#"
+        Return $"#{Month(curDate)}/{DateAndTime.Day(curDate)}/{Year(curDate)}#"
     End Function
 
     Public Function m_ОчиститьВсеДанные() As String
