@@ -854,6 +854,7 @@ Module m_Functions
                 idxFile += 1
                 countTbl_ = 0
                 cntLoadtbl = 0
+                errbyCD = False
 
                 frmImp.ProgressBar2.Value = 0
 

@@ -38,7 +38,7 @@ Friend Module TestSupport
         Dim psi As New ProcessStartInfo("sqlite3", """" & If(db, strBD) & """") With {
             .RedirectStandardInput = True, .RedirectStandardOutput = True, .UseShellExecute = False,
             .StandardOutputEncoding = System.Text.Encoding.UTF8}
-        Using p As Process = Process.Start(psi)
+        Using p As System.Diagnostics.Process = System.Diagnostics.Process.Start(psi)
             Dim w As New StreamWriter(p.StandardInput.BaseStream, New System.Text.UTF8Encoding(False))
             w.Write(text) : w.Close()
             Dim res As String = p.StandardOutput.ReadToEnd()
