@@ -108,4 +108,16 @@ Public Class frmГлавная
         MsgBox(IIf(res = "", "Данные удалены.", res), IIf(res = "", MsgBoxStyle.Information, MsgBoxStyle.Exclamation), "Очистка данных")
     End Sub
 
+    Private Sub btn_Отчёт_Click(sender As Object, e As EventArgs) Handles btn_Отчёт_суб.Click, btn_Отчёт_суб1.Click, btn_Отчёт_лесн.Click, btn_Отчёт_лесн1.Click, btn_Отчёт_уч_лесн.Click, btn_Отчёт_Раздел_1.Click, btn_Договоры.Click
+        Select Case True
+            Case sender Is btn_Отчёт_суб : L_Отчёт_суб()
+            Case sender Is btn_Отчёт_суб1 : L_Отчёт_суб1()
+            Case sender Is btn_Отчёт_лесн : L_Отчёт_лесн()
+            Case sender Is btn_Отчёт_лесн1 : L_Отчёт_лесн1()
+            Case sender Is btn_Отчёт_уч_лесн : L_Отчёт_уч_лесн()
+            Case sender Is btn_Отчёт_Раздел_1 : L_Отчёт_Раздел_1()
+            Case Else : L_6_ОИП_Свод()
+        End Select
+    End Sub
+
 End Class
