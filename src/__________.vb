@@ -26,7 +26,7 @@ Partial Public Class frmВводЛлот
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Ошибки")
         End Try
     End Sub
-    Private Sub txtbox_NumLot_Leave(sender As Object, e As EventArgs)  'номер лота
+    Private Sub txtbox_NumLot_Leave(sender As Object, e As EventArgs) Handles txtbox_NumLot.Leave  'номер лота
         If Trim(sender.Text) <> String.Empty Then
             If Trim(sender.Text) <> String.Empty Then
                 ' Val reads only the leading number, so "12abc" counts as 12; focus goes back to
@@ -38,7 +38,7 @@ Partial Public Class frmВводЛлот
             End If
         End If
     End Sub
-    Private Sub dtGrid_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs)
+    Private Sub dtGrid_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles dtGrid.CellValidating
         ' Columns 0–7 are not checked; empty cells and the new row pass without parsing.
         If e.ColumnIndex > 7 Then      ' с 8-го столбца и дальше идут числовые значения
             dtGrid.Rows(e.RowIndex).ErrorText = ""
@@ -61,12 +61,12 @@ Partial Public Class frmВводЛлот
 
     End Sub
 
-    Private Sub dtGrid_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub dtGrid_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles dtGrid.CellEndEdit
         ' вкладка ОбработатьЛот
         dtGrid.Rows(e.RowIndex).ErrorText = String.Empty
     End Sub
     Private Sub dtGrid_RowPostPaint(ByVal sender As Object, _
-    ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs)
+    ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs) Handles dtGrid.RowPostPaint
 
         ' если строка выделена
         If dtGrid.Rows(e.RowIndex).Selected Then

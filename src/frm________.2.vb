@@ -3,28 +3,6 @@ Imports System.Data.OleDb
 Partial Public Class frmВводЛлот
     Inherits System.Windows.Forms.Form
 
-    Public nameLes_ As String
-    Public aukNum As String
-    Public aukDate As String
-    Public aukLes As String
-    'товое лесничество аукцтона
-
-    Public lotNum As String
-    Public lotOrg As String
-    Public Ed_ As String
-    'цена по 100%
-    Public Price02_ As Decimal
-    Public Price03_ As Decimal
-
-    Public Price12_ As Decimal
-    Public Price13_ As Decimal
-
-    Public Price22_ As Decimal
-    Public Price23_ As Decimal
-
-    Public cdlotOs As String 'код ос. лота
-    Public modelotOs As Boolean 'лот в осложн. вр-ниях
-
     Private Sub frm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             Me.WindowState = FormWindowState.Maximized
@@ -58,12 +36,12 @@ Partial Public Class frmВводЛлот
                 strQueryView = String.Format(" FROM Лоты as Lt WHERE Год='{0}' AND КодСубъектаРФ='{1}' AND КодЛесничестваАук='{2}' AND КодЛесничества='{3}' AND " & _
                                             "Аукцион_Дата={4} AND Аукцион_Номер='{5}' AND Лот_Номер={6}", codeYear, codeSub, aukLes, cdLes_, _
                                              dateConvert(aukDate), aukNum, lotNum)
-                cdlotOs = ВзятьОсобенности(strQueryView, "")
+                cdlotOs = ВзятьОсобенности(strQueryView, "КодОсобенностей")
 
                 'поле НДС Z
-                txtbox_Z.Text = Val(ВзятьОсобенности(strQueryView, ""))
+                txtbox_Z.Text = Val(ВзятьОсобенности(strQueryView, "КолЗаявителей"))
 
-                Chbx_replay.Checked = ВзятьОсобенности(strQueryView, "")
+                Chbx_replay.Checked = ВзятьОсобенности(strQueryView, "Повторно")
                 cmbox_Лесничество.SelectedIndex = StartIndex
                 cmbox_Org.SelectedIndex = cmbox_Org.FindString(lotOrg)
                 txtbox_Sqrl.Text = Sqrl_
@@ -102,7 +80,7 @@ Partial Public Class frmВводЛлот
         End Try
     End Sub
 
-    Private Sub btn_Close_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btn_Close_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_Close.Click
         Me.Close()
     End Sub
 
@@ -152,7 +130,7 @@ Partial Public Class frmВводЛлот
 
 #End Region
 
-    Private Sub cmbox_Org_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub cmbox_Org_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmbox_Org.Validating
         If sender.Text.ToString <> "" Then
             Dim fls = (From it In cmbox_Org.Items).Distinct.ToList
             If Not fls.Contains(sender.Text.ToString) Then

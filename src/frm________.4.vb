@@ -21,7 +21,7 @@ Partial Public Class frmВводЛлот
 #End Region
 
 #Region "Клик сохранить лот"
-    Private Sub btnSave_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub btnSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSave.Click
         Dim answer As String
         answer = m_Save()
 
@@ -40,21 +40,21 @@ Partial Public Class frmВводЛлот
 #Region "Проверки ввода "
 
     '-- Проверки ввода в поле Цены
-    Private Sub txtbox_Price1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtbox_Price1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtbox_Price01.KeyPress, txtbox_Price02.KeyPress, txtbox_Price03.KeyPress
         If (Asc(e.KeyChar) <> 44 AndAlso Asc(e.KeyChar) <> 13 AndAlso Asc(e.KeyChar) <> 8 AndAlso Not IsNumeric(e.KeyChar)) Then
             e.Handled = True
         End If
 
     End Sub
 
-    Private Sub Price2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub Price2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtbox_Sqrl.KeyPress
         If (Asc(e.KeyChar) <> 44 AndAlso Asc(e.KeyChar) <> 13 AndAlso Asc(e.KeyChar) <> 8 AndAlso Not IsNumeric(e.KeyChar)) Then
             e.Handled = True
         End If
     End Sub
 
     '-- Проверки ввода поле Номера лота
-    Private Sub txtbox_NumLot_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtbox_NumLot_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtbox_NumLot.KeyPress, txtbox_Z.KeyPress
         If (Asc(e.KeyChar) <> 13 AndAlso Asc(e.KeyChar) <> 8 AndAlso Not IsNumeric(e.KeyChar)) Then
             e.Handled = True
         End If
@@ -62,7 +62,7 @@ Partial Public Class frmВводЛлот
 #End Region
 
 #Region "Проверки Ввода - При потере фокуса"
-    Private Sub txtbox_Sqrl_Validated(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub txtbox_Sqrl_Validated(ByVal sender As Object, ByVal e As EventArgs) Handles txtbox_Sqrl.Validated
         Dim num As Decimal = 0
         If sender.Text <> "" Then
             Decimal.TryParse(sender.Text.ToString, num)
@@ -81,7 +81,7 @@ Partial Public Class frmВводЛлот
 #End Region
 
 #Region "Изменение поля со значением ВЫБОРА ПОБЕДИТЕЛЯ"
-    Private Sub cmbox_WinnerMode_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub cmbox_WinnerMode_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles cmbox_WinnerMode.SelectedIndexChanged
 
         '-- Устанавливаем значение ВЫБОРА ПОБЕДИТЕЛЯ
         If Not modeLoading Then

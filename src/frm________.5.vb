@@ -56,7 +56,7 @@ Partial Public Class frmВводЛлот
         End Try
     End Sub
 
-    Private Sub cmbox_ВидПользования_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cmbox_ВидПользования_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbox_ВидПользования.SelectedIndexChanged
         ' Choosing a specific kind clears the filled-figures check box; "00" adds no kind filter.
         If cmbox_ВидПользования.SelectedItem(0) <> "00" Then checkbox_Empty.Checked = False
         m_Фильтры()
@@ -65,7 +65,7 @@ Partial Public Class frmВводЛлот
 
 #Region "Двойной щелчок по ячейке - для кода поставновления и организатора торгов "
 
-    Private Sub dtGrid_DataBindingComplete(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs)
+    Private Sub dtGrid_DataBindingComplete(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dtGrid.DataBindingComplete
         Cursor.Current = Cursors.WaitCursor
         For Each column As DataGridViewColumn In dtGrid.Columns
             ' Header clicks no longer sort by themselves; only code can sort the columns.
@@ -76,7 +76,7 @@ Partial Public Class frmВводЛлот
 #End Region
 
 #Region "Проверка на числа при вводе данных в некоторых ячейках "
-    Private Sub dtGrid_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs)
+    Private Sub dtGrid_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dtGrid.EditingControlShowing
         Dim listCols As String() = {"УстЕжОбъём", "Площадь_га", "Цена_нач_ставка_ед", "Цена_начальная_ед", "Цена_аукциона_ед",
                                         "Цена_нач_ставка_лот", "Цена_начальная_лот", "Цена_аукциона_лот"}
         ' The grid reuses one editing TextBox for every cell, so the handler is removed first;

@@ -5,7 +5,7 @@ Partial Public Class frmВводЛлот
 
 
 
-    Private Sub dtGrid_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dtGrid_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dtGrid.CellValueChanged
         ' Header-row changes carry a negative row index and are ignored.
         If e.RowIndex < 0 Then Return
 
@@ -303,7 +303,7 @@ Partial Public Class frmВводЛлот
         End Try
     End Sub
 
-    Private Sub dtGrid_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dtGrid_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dtGrid.CellValidated
     End Sub
 
     ''' <summary>
@@ -311,7 +311,7 @@ Partial Public Class frmВводЛлот
     ''' DBNull, which raises CellValueChanged again with an empty value.
     ''' </summary>
     Private Sub dtGrid_CellFormatting(ByVal sender As Object, _
-                                      ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs)
+                                      ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dtGrid.CellFormatting
 
         Try
             If e.RowIndex >= 0 Then
@@ -332,13 +332,13 @@ Partial Public Class frmВводЛлот
     End Sub
 
 
-    Private Sub checkbox_Empty_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub checkbox_Empty_CheckedChanged(sender As Object, e As EventArgs) Handles checkbox_Empty.CheckedChanged
         ' A checked box passes 1 to m_Фильтры, unchecked passes 0.
         m_Фильтры(IIf(sender.Checked, 1, 0))
 
     End Sub
 
-    Private Sub cmbox_Ed_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cmbox_Ed_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbox_Ed.SelectedIndexChanged
         m_ИзменитьВидИсп()
     End Sub
 End Class
