@@ -160,7 +160,7 @@ Partial Public Class frmВводЛлот
                         Dim sqrls As List(Of Decimal?) = (From r_ As DataRow In ds.Tables("ВидыИспользования")
                                                          Where r_.Field(Of String)("КодВидИсп") Like "*000000" AndAlso r_.Field(Of Decimal?)("Площадь_га").HasValue
                                                          Select r_.Field(Of Decimal?)("Площадь_га")).ToList
-                        If sqrls.Count > 0 AndAlso sqrls.Sum() < Sqrl_ Then Throw New MyException($"Общая площадь по лоту меньше, чем сумма площадей видов использования")
+                        If sqrls.Count > 0 AndAlso sqrls.Sum() > Sqrl_ Then Throw New MyException($"Общая площадь по лоту меньше, чем сумма площадей видов использования")
                     End If
 
                     ''Сравнение площадей видов и подвидов

@@ -202,15 +202,15 @@ Partial Public Class frmВводЛлот
                     Dim СуммаЦена As String = ""
                     СуммаЦена = dtGrid.Rows(e.RowIndex).Cells("СуммаЦена").Value.ToString
                     ' A row with СуммаЦена belongs to a group: the edited column is summed over
-                    ' the group prefix and written to the first row whose СуммаЦена shares it,
-                    ' with a zero total shown as blank.
+                    ' the group prefix and written to the first row whose КодВидИсп shares it (the
+                    ' group head), with a zero total shown as blank.
                     If СуммаЦена <> "" Then
                         Dim valSumm = (From x In ds.Tables("ВидыИспользования")
                        Where x.Field(Of String)("КодВидИсп").Substring(0, 2) = СуммаЦена.Substring(0, 2)
                        Select x.Field(Of Decimal?)(dtGrid.Columns(e.ColumnIndex).Name)).ToList.Sum
 
                         Dim iRow As Integer = (From r As DataGridViewRow In dtGrid.Rows
-                                               Where r.Cells("СуммаЦена").Value.ToString.Substring(0, 2) = СуммаЦена.Substring(0, 2)
+                                               Where r.Cells("КодВидИсп").Value.ToString.Substring(0, 2) = СуммаЦена.Substring(0, 2)
                                                Select r.Index).First
                         dtGrid.Rows(iRow).Cells(e.ColumnIndex).Value = IIf(valSumm = 0, DBNull.Value, valSumm)
                     Else

@@ -1,0 +1,142 @@
+''' <summary>Аукционы и лоты: frmАукционы → frmВводАукцион, frmЛоты → frmВводЛлот, объединение, контроль.</summary>
+Public Class АукционыTests
+    Private WithEvents tmr As New Timer With {.Interval = 100}
+    Private ждём As Type, действие As Action(Of Form)
+
+    ''' <summary>Выполнит действие в модальной форме типа T, когда она откроется.</summary>
+    Private Sub ПриОткрытии(Of T As Form)(ByVal act As Action(Of T))
+        ждём = GetType(T) : действие = Sub(f) act(CType(f, T))
+        tmr.Start()
+    End Sub
+
+    Private Sub tmr_Tick(sender As Object, e As EventArgs) Handles tmr.Tick
+        Dim f As Form = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.GetType() Is ждём AndAlso x.Visible)
+        If f Is Nothing Then Exit Sub
+        tmr.Stop()
+        действие(f)
+    End Sub
+
+    Private Sub ВвестиАукцион(ByVal frm As frmАукционы, ByVal num As String, ByVal btn As Button)
+        ПриОткрытии(Of frmВводАукцион)(Sub(f)
+                                           f.txtbox_Auk.Text = num
+                                           f.datepicker_Auk.Value = New Date(2023, 9, 18)
+                                           f.btn_Save.PerformClick()
+                                           If f.Visible Then f.Close()
+                                       End Sub)
+        btn.PerformClick()
+    End Sub
+
+    Private Function ОткрытьЛоты(ByVal les As String) As frmЛоты
+        Dim frm As New frmЛоты With {.aukNum = "7", .aukDate = "18.09.2023 0:00:00", .aukLes = les}
+        frm.Show()
+        Return frm
+    End Function
+
+    ''' <summary>Новый лот: площадь 10 га, древесина (строка 001) и рекреация (строка 050) с площадями a1, a2.</summary>
+    Private Function ВвестиЛот(ByVal lots As frmЛоты, ByVal a1 As Decimal, ByVal a2 As Decimal) As frmВводЛлот
+        lots.btn_Добавить.PerformClick()
+        Dim f As frmВводЛлот = Application.OpenForms.OfType(Of frmВводЛлот).Single()
+        Application.DoEvents() ' грид отрисован: нули показаны пустыми, как у пользователя
+        f.txtbox_NumLot.Text = "1"
+        f.txtbox_Z.Text = "2"
+        f.cmbox_WinnerMode.SelectedValue = "03"
+        f.cmbox_Org.Text = "ООО Лес"
+        f.txtbox_Sqrl.Text = "10"
+        f.cmbox_Ed.SelectedItem = "За единицу измерения"
+        Dim r = Function(code As String) f.dtGrid.Rows.Cast(Of DataGridViewRow).First(Function(x) x.Cells("КодВидИсп").Value = code)
+        For Each v In {New Object() {"01000000", a1, 300D, 100D, 120D, 150D}, New Object() {"41000000", a2, 0D, 200D, 250D, 300D}}
+            For Each c In {"Площадь_га", "УстЕжОбъём", "Цена_нач_ставка_ед", "Цена_начальная_ед", "Цена_аукциона_ед"}.Zip(v.Skip(1), Function(n, x) New With {n, x})
+                If c.x = 0 Then Continue For
+                f.dtGrid.CurrentCell = r(v(0)).Cells(c.n) ' щелчок по ячейке, ввод числа, Enter
+                f.dtGrid.BeginEdit(True)
+                f.dtGrid.EditingControl.Text = c.x.ToString
+                f.dtGrid.EndEdit()
+                Application.DoEvents()
+            Next
+        Next
+        f.btnSave.PerformClick()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub Аукцион_ВведёнИзСписка_НайденВТаблице()
+        Init() : Settings("50", "01")
+        Dim frm As New frmАукционы
+        frm.Show()
+        Try
+            ВвестиАукцион(frm, "7", frm.btn_Добавить)
+            Assert.Equal("2023|50|01|2023-09-18 00:00:00|7|", Sql("SELECT * FROM Аукционы;"))
+            Assert.Equal("7", frm.dtGrid.CurrentRow.Cells("Аукцион_Номер").Value)
+            ВвестиАукцион(frm, "8", frm.btn_Изменить)
+            Assert.Equal("8", Sql("SELECT Аукцион_Номер FROM Аукционы;"))
+            Assert.Equal("8", frm.dtGrid.CurrentRow.Cells("Аукцион_Номер").Value)
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Аукцион_УжеЕсть_Отказ()
+        Init() : Settings("50", "01")
+        Sql("INSERT INTO Аукционы VALUES('2023','50','01','2023-09-18 00:00:00','7','');")
+        Dim frm As New frmАукционы
+        frm.Show()
+        Try
+            ВвестиАукцион(frm, "7", frm.btn_Добавить)
+            Assert.Contains(Messages, Function(m) m.Contains("Такая запись уже существует!"))
+            Assert.Equal("1", Sql("SELECT Count(*) FROM Аукционы;"))
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Лот_ДваВидаИспользования_Сохранён_ЧитаетсяПриИзменении()
+        Init() : Settings("50", "01")
+        Sql("INSERT INTO Аукционы VALUES('2023','50','01','2023-09-18 00:00:00','7','');")
+        Dim lots As frmЛоты = ОткрытьЛоты("01")
+        Try
+            Dim f As frmВводЛлот = ВвестиЛот(lots, 6D, 4D)
+            Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+            Assert.False(f.Visible)
+            Assert.True(lots.Visible)
+            Assert.Equal("01|1|ООО Лес|10.0|За единицу измерения|03|2|0", Sql("SELECT КодЛесничества, Лот_Номер, Договор_Организация, Площадь_га, ЕдЦены, КодОсобенностей, КолЗаявителей, Повторно FROM Лоты;"))
+            Assert.Equal("01000000|6.0|300.0|100.0|30000.0" & vbLf & "41000000|4.0|4.0|200.0|800.0",
+                         Sql("SELECT КодВидИсп, Площадь_га, УстЕжОбъём, Цена_нач_ставка_ед, Цена_нач_ставка_лот FROM ВидыИспользования ORDER BY КодВидИсп;"))
+            Assert.Equal("1", lots.dtGrid.CurrentRow.Cells("Лот_Номер").Value.ToString)
+
+            lots.btn_Изменить.PerformClick()
+            f = Application.OpenForms.OfType(Of frmВводЛлот).Single()
+            Assert.Equal("1", f.txtbox_NumLot.Text)
+            Assert.Equal("10", f.txtbox_Sqrl.Text)
+            Assert.Equal("2", f.txtbox_Z.Text)
+            Assert.Equal("03", f.cmbox_WinnerMode.SelectedValue)
+            Assert.Equal("ООО Лес", f.cmbox_Org.Text)
+            Assert.Equal("За единицу измерения", f.cmbox_Ed.SelectedItem)
+            Dim areas = f.dtGrid.Rows.Cast(Of DataGridViewRow).Where(Function(x) Not IsDBNull(x.Cells("Площадь_га").Value) AndAlso x.Cells("Площадь_га").Value <> 0) _
+                .Select(Function(x) x.Cells("КодВидИсп").Value & "=" & x.Cells("Площадь_га").Value).ToList()
+            Assert.Equal({"01000000=6", "41000000=4"}, areas)
+            f.Close()
+        Finally
+            For Each x In Application.OpenForms.OfType(Of frmВводЛлот).ToList() : x.Close() : Next
+            lots.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Лот_ВидыИспользованияБольшеПлощади_Отказ()
+        Init() : Settings("50", "01")
+        Sql("INSERT INTO Аукционы VALUES('2023','50','01','2023-09-18 00:00:00','7','');")
+        Dim lots As frmЛоты = ОткрытьЛоты("01")
+        Try
+            Dim f As frmВводЛлот = ВвестиЛот(lots, 6D, 6D)
+            Assert.Contains(Messages, Function(m) m.Contains("Общая площадь по лоту меньше, чем сумма площадей видов использования"))
+            Assert.True(f.Visible)
+            Assert.Equal("0", Sql("SELECT Count(*) FROM Лоты;"))
+            f.Close()
+        Finally
+            For Each x In Application.OpenForms.OfType(Of frmВводЛлот).ToList() : x.Close() : Next
+            lots.Close()
+        End Try
+    End Sub
+End Class
