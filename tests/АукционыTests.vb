@@ -139,4 +139,43 @@ Public Class АукционыTests
             lots.Close()
         End Try
     End Sub
+    <Fact>
+    Public Sub Объединение_ДваЛесничества_ВЦентральныйАукцион()
+        Init() : Settings("50", "00")
+        Sql("INSERT INTO Аукционы VALUES('2023','50','01','2023-09-18 00:00:00','7',''), ('2023','50','02','2023-09-18 00:00:00','7','');" &
+            "INSERT INTO Лоты (Год, КодСубъектаРФ, КодЛесничестваАук, Аукцион_Дата, Аукцион_Номер, КодЛесничества, Лот_Номер) VALUES " &
+            "('2023','50','01','2023-09-18 00:00:00','7','01',1), ('2023','50','02','2023-09-18 00:00:00','7','02',2);")
+        Dim frm As New frmАукционы
+        frm.Show()
+        Try
+            Assert.Equal(2, frm.dtGrid.Rows.Count)
+            For Each r As DataGridViewRow In frm.dtGrid.Rows : r.Cells(nameColumnCheck).Value = True : Next
+            frm.btn_Объединить.PerformClick()
+            Assert.Equal({"Объединение выполнено."}, Messages)
+            Assert.Equal("00|7|1-2", Sql("SELECT КодЛесничества, Аукцион_Номер, ПереченьЛотов FROM Аукционы;"))
+            Assert.Equal("00|01|1" & vbLf & "00|02|2", Sql("SELECT КодЛесничестваАук, КодЛесничества, Лот_Номер FROM Лоты ORDER BY Лот_Номер;"))
+            Assert.Equal("00", frm.dtGrid.Rows.Cast(Of DataGridViewRow).Single().Cells("КодЛесничества").Value)
+        Finally
+            frm.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub КонтрольАукционов_ОшибкиВФайле()
+        Init() : Settings("50", "01")
+        Sql("INSERT INTO Аукционы VALUES('2023','50','01','2023-09-18 00:00:00','7','3');" &
+            "INSERT INTO Лоты (Год, КодСубъектаРФ, КодЛесничестваАук, Аукцион_Дата, Аукцион_Номер, КодЛесничества, Лот_Номер, Площадь_га, КолЗаявителей) VALUES " &
+            "('2023','50','01','2023-09-18 00:00:00','7','01',3, 10, 0);")
+        Dim frm As frmГлавная = Pr_ZALRODEX_tmp.My.MyProject.Forms.frmГлавная
+        frm.Show()
+        Try
+            frm.btn_КонтрольАук.PerformClick()
+            Dim txt As String = File.ReadAllText(file_ОшибокКонтроля, System.Text.Encoding.GetEncoding(1251))
+            Assert.Contains("Московская область", txt)
+            Assert.Contains("Количество лотов в аукционе меньше самого большого номера лота", txt)
+        Finally
+            frm.Close()
+            Pr_ZALRODEX_tmp.My.MyProject.Forms.frmГлавная = Nothing
+        End Try
+    End Sub
 End Class
