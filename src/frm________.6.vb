@@ -5,7 +5,7 @@ Partial Public Class frmВводЛлот
 
 
 
-    Private Sub dtGrid_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dtGrid_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dtGrid.CellValueChanged
         ' Header-row changes carry a negative row index and are ignored.
         If e.RowIndex < 0 Then Return
 
@@ -202,15 +202,15 @@ Partial Public Class frmВводЛлот
                     Dim СуммаЦена As String = ""
                     СуммаЦена = dtGrid.Rows(e.RowIndex).Cells("СуммаЦена").Value.ToString
                     ' A row with СуммаЦена belongs to a group: the edited column is summed over
-                    ' the group prefix and written to the first row whose СуммаЦена shares it,
-                    ' with a zero total shown as blank.
+                    ' the group prefix and written to the first row whose КодВидИсп shares it (the
+                    ' group head), with a zero total shown as blank.
                     If СуммаЦена <> "" Then
                         Dim valSumm = (From x In ds.Tables("ВидыИспользования")
                        Where x.Field(Of String)("КодВидИсп").Substring(0, 2) = СуммаЦена.Substring(0, 2)
                        Select x.Field(Of Decimal?)(dtGrid.Columns(e.ColumnIndex).Name)).ToList.Sum
 
                         Dim iRow As Integer = (From r As DataGridViewRow In dtGrid.Rows
-                                               Where r.Cells("СуммаЦена").Value.ToString.Substring(0, 2) = СуммаЦена.Substring(0, 2)
+                                               Where r.Cells("КодВидИсп").Value.ToString.Substring(0, 2) = СуммаЦена.Substring(0, 2)
                                                Select r.Index).First
                         dtGrid.Rows(iRow).Cells(e.ColumnIndex).Value = IIf(valSumm = 0, DBNull.Value, valSumm)
                     Else
@@ -303,7 +303,7 @@ Partial Public Class frmВводЛлот
         End Try
     End Sub
 
-    Private Sub dtGrid_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub dtGrid_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dtGrid.CellValidated
     End Sub
 
     ''' <summary>
@@ -311,7 +311,7 @@ Partial Public Class frmВводЛлот
     ''' DBNull, which raises CellValueChanged again with an empty value.
     ''' </summary>
     Private Sub dtGrid_CellFormatting(ByVal sender As Object, _
-                                      ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs)
+                                      ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dtGrid.CellFormatting
 
         Try
             If e.RowIndex >= 0 Then
@@ -332,13 +332,13 @@ Partial Public Class frmВводЛлот
     End Sub
 
 
-    Private Sub checkbox_Empty_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub checkbox_Empty_CheckedChanged(sender As Object, e As EventArgs) Handles checkbox_Empty.CheckedChanged
         ' A checked box passes 1 to m_Фильтры, unchecked passes 0.
         m_Фильтры(IIf(sender.Checked, 1, 0))
 
     End Sub
 
-    Private Sub cmbox_Ed_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cmbox_Ed_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbox_Ed.SelectedIndexChanged
         m_ИзменитьВидИсп()
     End Sub
 End Class
