@@ -59,6 +59,11 @@ Public Class frmГлавная
         frmSqr_.Show()
     End Sub
 
+    Private Sub btn_ОбъектыЛУ_Click(sender As Object, e As EventArgs) Handles btn_ОбъектыЛУ.Click
+        Me.Hide()
+        frmTaxation.Show()
+    End Sub
+
     Private Sub btn_Импорт_Click(sender As Object, e As EventArgs) Handles btn_Импорт.Click
         Using frm As New frmИмпорт
             frm.ShowDialog()
