@@ -447,11 +447,11 @@ INSERT INTO Сп_ПериодОтчёта (КодПериодаОтчёта, Н�
     ('3', '9 месяцев'),
     ('4', 'год');
 
--- Outcome of a lot. The lot form requires: no applicants ↔ '01'; exactly one applicant ↔ '04'.
+-- Outcome of a lot. The lot form requires: no applicants ↔ '01'; exactly one applicant ↔ '04';
+-- on reopening a lot it selects '01' as item 0, '02' as item 1 and any other code as item 2.
 INSERT INTO Сп_Особенности (КодОсобенностей, НаименованиеОсобенностей) VALUES
     ('01', 'Нет победителя (договор не заключён)'),
-    ('02', 'Единственный участник (заявка единственного участника)'),
-    ('03', 'Единственный победитель (нет заявки единственного участника)'),
+    ('02', 'Договор заключён с победителем аукциона'),
     ('04', 'Договор заключён с единственным участником');
 
 -- Kinds of forest use. Groups 14, 23 and 33 have sub-kinds whose volume and prices are summed

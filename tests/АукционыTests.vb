@@ -39,7 +39,7 @@ Public Class АукционыTests
         Application.DoEvents() ' грид отрисован: нули показаны пустыми, как у пользователя
         f.txtbox_NumLot.Text = "1"
         f.txtbox_Z.Text = "2"
-        f.cmbox_WinnerMode.SelectedValue = "03"
+        f.cmbox_WinnerMode.SelectedValue = "02"
         f.cmbox_Org.Text = "ООО Лес"
         f.txtbox_Sqrl.Text = "10"
         f.cmbox_Ed.SelectedItem = "За единицу измерения"
@@ -100,7 +100,7 @@ Public Class АукционыTests
             Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
             Assert.False(f.Visible)
             Assert.True(lots.Visible)
-            Assert.Equal("01|1|ООО Лес|10.0|За единицу измерения|03|2|0", Sql("SELECT КодЛесничества, Лот_Номер, Договор_Организация, Площадь_га, ЕдЦены, КодОсобенностей, КолЗаявителей, Повторно FROM Лоты;"))
+            Assert.Equal("01|1|ООО Лес|10.0|За единицу измерения|02|2|0", Sql("SELECT КодЛесничества, Лот_Номер, Договор_Организация, Площадь_га, ЕдЦены, КодОсобенностей, КолЗаявителей, Повторно FROM Лоты;"))
             Assert.Equal("01000000|6.0|300.0|100.0|30000.0" & vbLf & "41000000|4.0|4.0|200.0|800.0",
                          Sql("SELECT КодВидИсп, Площадь_га, УстЕжОбъём, Цена_нач_ставка_ед, Цена_нач_ставка_лот FROM ВидыИспользования ORDER BY КодВидИсп;"))
             Assert.Equal("1", lots.dtGrid.CurrentRow.Cells("Лот_Номер").Value.ToString)
@@ -110,7 +110,7 @@ Public Class АукционыTests
             Assert.Equal("1", f.txtbox_NumLot.Text)
             Assert.Equal("10", f.txtbox_Sqrl.Text)
             Assert.Equal("2", f.txtbox_Z.Text)
-            Assert.Equal("03", f.cmbox_WinnerMode.SelectedValue)
+            Assert.Equal("02", f.cmbox_WinnerMode.SelectedValue)
             Assert.Equal("ООО Лес", f.cmbox_Org.Text)
             Assert.Equal("За единицу измерения", f.cmbox_Ed.SelectedItem)
             Dim areas = f.dtGrid.Rows.Cast(Of DataGridViewRow).Where(Function(x) Not IsDBNull(x.Cells("Площадь_га").Value) AndAlso x.Cells("Площадь_га").Value <> 0) _
