@@ -1468,12 +1468,12 @@ Module L_Аналитика
     ' формирование форм 6-ОИП по договорам - суммы по субъекту
     Sub L_6_ОИП_Свод()
         ' Contracts are summed per right-of-use code onto three sheets of one template. CLes "*"
-        ' means all forestries of the subject and shows up in the file name.
+        ' means all forestries of the subject (codeLes "00" of the main window).
         Using cn As New OleDb.OleDbConnection(String.Format(strConnBD, strBD))
             Try
                 cn.Open()
                 Dim CSub As String = codeSub
-                Dim CLes As String = codeLes
+                Dim CLes As String = IIf(codeLes = "00", "*", codeLes)
                 Dim qwr As String = ""
                 Dim ncol As Integer = 13 ' начальный столбец листа Dohog
                 Dim n As Integer = 4
