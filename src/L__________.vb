@@ -840,6 +840,8 @@ Module L_Аналитика
                 rdr.Close()
 
                 If codeLes = "00" Then
+                    myApp.quit ' отчёт строится только по одному лесничеству: Excel и окно выполнения закрываются
+                    L_Выполнение_ПБ.Close()
                 Else
                     ' Постановка итого
                     myWS.cells(9, 6).value = Кавычки(frmГлавная.cmbox_Субъект.Text)
@@ -1007,6 +1009,8 @@ Module L_Аналитика
 
                 ' Only a specific forestry fills and saves the file.
                 If codeLes = "00" Then
+                    myApp.quit ' отчёт строится только по одному лесничеству: Excel и окно выполнения закрываются
+                    L_Выполнение_ПБ.Close()
                 Else
                     ' Постановка итого
                     myWS.cells(9, 6).value = Кавычки(frmГлавная.cmbox_Субъект.Text)

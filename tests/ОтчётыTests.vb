@@ -152,4 +152,12 @@ Public Class ОтчётыTests
         Assert.Equal("Нет данных!!!", Messages.Single())
         Assert.Equal(0, ExcelApplication.OpenWorkbookCount)
     End Sub
+
+    <Fact>
+    Public Sub ОдноЛесничество_ПриВсех_НичегоНеОставленоОткрытым()
+        Init() : Settings("50", "00") : Sql(Данные18)
+        Нажать(Function(f) f.btn_Отчёт_лесн1)
+        Assert.Equal(0, ExcelApplication.OpenWorkbookCount)
+        Assert.False(Application.OpenForms.OfType(Of L_Выполнение_ПБ).Any(Function(f) f.Visible))
+    End Sub
 End Class
