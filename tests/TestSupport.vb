@@ -33,6 +33,18 @@ Friend Module TestSupport
         Assert.True(m_ВзятьСловари())
     End Sub
 
+    ''' <summary>Главное окно программы (экземпляр по умолчанию), открытое по настройкам из с_Вход.</summary>
+    Public Function Главная() As frmГлавная
+        Dim frm As frmГлавная = Pr_ZALRODEX_tmp.My.MyProject.Forms.frmГлавная
+        frm.Show()
+        Return frm
+    End Function
+
+    Public Sub ЗакрытьГлавную()
+        Pr_ZALRODEX_tmp.My.MyProject.Forms.frmГлавная.Close()
+        Pr_ZALRODEX_tmp.My.MyProject.Forms.frmГлавная = Nothing
+    End Sub
+
     ''' <summary>Выполняет SQL в базе теста через sqlite3 и возвращает вывод (столбцы через |).</summary>
     Public Function Sql(ByVal text As String, Optional ByVal db As String = Nothing) As String
         Dim psi As New ProcessStartInfo("sqlite3", """" & If(db, strBD) & """") With {

@@ -169,16 +169,14 @@ Public Class АукционыTests
         Sql("INSERT INTO Аукционы VALUES('2023','50','01','2023-09-18 00:00:00','7','3');" &
             "INSERT INTO Лоты (Год, КодСубъектаРФ, КодЛесничестваАук, Аукцион_Дата, Аукцион_Номер, КодЛесничества, Лот_Номер, Площадь_га, КолЗаявителей) VALUES " &
             "('2023','50','01','2023-09-18 00:00:00','7','01',3, 10, 0);")
-        Dim frm As frmГлавная = Pr_ZALRODEX_tmp.My.MyProject.Forms.frmГлавная
-        frm.Show()
+        Dim frm = Главная()
         Try
             frm.btn_КонтрольАук.PerformClick()
             Dim txt As String = File.ReadAllText(file_ОшибокКонтроля, System.Text.Encoding.GetEncoding(1251))
             Assert.Contains("Московская область", txt)
             Assert.Contains("Количество лотов в аукционе меньше самого большого номера лота", txt)
         Finally
-            frm.Close()
-            Pr_ZALRODEX_tmp.My.MyProject.Forms.frmГлавная = Nothing
+            ЗакрытьГлавную()
         End Try
     End Sub
 End Class

@@ -2,17 +2,6 @@
 Public Class ГлавнаяTests
     Private ReadOnly Startup As String = Application.StartupPath
 
-    Private Function Главная() As frmГлавная
-        Dim frm As frmГлавная = Pr_ZALRODEX_tmp.My.MyProject.Forms.frmГлавная
-        frm.Show()
-        Return frm
-    End Function
-
-    Private Sub Закрыть()
-        Pr_ZALRODEX_tmp.My.MyProject.Forms.frmГлавная.Close()
-        Pr_ZALRODEX_tmp.My.MyProject.Forms.frmГлавная = Nothing
-    End Sub
-
     Private Sub Объект(ByVal les As String, ByVal sqrLU As String, ParamArray razr() As String)
         Sql($"INSERT INTO Данные_18ГЛР_1_ПлощадьЛесн VALUES('50','{les}',{sqrLU},10);" &
             $"INSERT INTO Данные_18ГЛР_2_ОбъектыЛУ (КодСубъектаРФ,КодЛесничества,ЛеснойУчасток,ГодТаксации,ДатаДокументации,Площадь) VALUES('50','{les}','Участок','2020','2021-03-01 00:00:00',0);" &
@@ -35,7 +24,7 @@ Public Class ГлавнаяTests
             Assert.Null(frmSqr_)
             Assert.True(frm.Visible)
         Finally
-            Закрыть()
+            ЗакрытьГлавную()
         End Try
     End Sub
 
@@ -53,7 +42,7 @@ Public Class ГлавнаяTests
             Assert.DoesNotContain("Дмитровское", txt)
             Assert.Contains("Всего ошибок: 1", txt)
         Finally
-            Закрыть()
+            ЗакрытьГлавную()
         End Try
     End Sub
 
@@ -70,7 +59,7 @@ Public Class ГлавнаяTests
         Try
             frm.btn_ПересФайл.PerformClick()
         Finally
-            Закрыть()
+            ЗакрытьГлавную()
         End Try
         Dim zip As String = Directory.GetFiles(Path.Combine(Startup, "АрхивыДляПересылки"), "*.dat.zip").Single()
         Assert.Contains("_Московская область_Клинское_2023", zip)
@@ -109,7 +98,7 @@ Public Class ГлавнаяTests
         Try
             frm.btn_ПересФайл.PerformClick()
         Finally
-            Закрыть()
+            ЗакрытьГлавную()
         End Try
         Assert.Equal("Московская область, Клинское лесничество сообщает, что за год 2023 года работы по лесоустройству не проводились.",
                      File.ReadAllText(fileEmptyData, System.Text.Encoding.GetEncoding(1251)).Trim())
@@ -151,7 +140,7 @@ Public Class ГлавнаяTests
             Assert.Equal("словари.xls", Sql("SELECT Имя_Файла FROM с_Журнал_Загрузки_Словарей;"))
             Assert.Equal("Подмосковье", frm.cmbox_Субъект.Text)
         Finally
-            Закрыть()
+            ЗакрытьГлавную()
         End Try
     End Sub
 
@@ -172,7 +161,7 @@ Public Class ГлавнаяTests
             Assert.Equal("0", Sql("SELECT Count(*) FROM с_Вход;"))
             Assert.True(frm.cmbox_Субъект.Enabled)
         Finally
-            Закрыть()
+            ЗакрытьГлавную()
         End Try
     End Sub
 End Class

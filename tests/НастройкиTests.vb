@@ -1,16 +1,5 @@
 ''' <summary>Запуск программы и настройки организации и периода (главное окно).</summary>
 Public Class НастройкиTests
-    Private Function Главная() As frmГлавная
-        Dim frm As frmГлавная = Pr_ZALRODEX_tmp.My.MyProject.Forms.frmГлавная
-        frm.Show()
-        Return frm
-    End Function
-
-    Private Sub Закрыть()
-        Pr_ZALRODEX_tmp.My.MyProject.Forms.frmГлавная.Close()
-        Pr_ZALRODEX_tmp.My.MyProject.Forms.frmГлавная = Nothing
-    End Sub
-
     <Fact>
     Public Sub Старт_НаНовойБазе_СпискиЗаполнены_ПанелиЗакрыты()
         Init()
@@ -25,7 +14,7 @@ Public Class НастройкиTests
             Assert.False(frm.panel_1_Ведение.Enabled)
             Assert.Equal(appProject & Version, frm.Text)
         Finally
-            Закрыть()
+            ЗакрытьГлавную()
         End Try
     End Sub
 
@@ -53,7 +42,7 @@ Public Class НастройкиTests
             Assert.True(frm.panel_1_Ведение.Enabled)
             Assert.True(frm.panel_2_ОбменДанными.Enabled)
             Assert.False(frm.cmbox_ГодR.Enabled)
-            Закрыть()
+            ЗакрытьГлавную()
 
             ' Перезапуск: настройки прочитаны из с_Вход
             codeSub = "" : codeLes = "" : codeYear = "" : codePeriod = ""
@@ -74,7 +63,7 @@ Public Class НастройкиTests
             Assert.False(frm.panel_1_Ведение.Enabled)
             Assert.Equal("Подтвердить", frm.btn_СохрВход.Text)
         Finally
-            Закрыть()
+            ЗакрытьГлавную()
         End Try
     End Sub
 End Class

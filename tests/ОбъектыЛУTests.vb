@@ -3,16 +3,13 @@ Public Class ОбъектыЛУTests
     Private Function Список() As frmTaxation
         Init()
         Settings("50", "01")
-        Dim main As frmГлавная = Pr_ZALRODEX_tmp.My.MyProject.Forms.frmГлавная
-        main.Show()
-        main.btn_ОбъектыЛУ.PerformClick()
+        Главная().btn_ОбъектыЛУ.PerformClick()
         Return Pr_ZALRODEX_tmp.My.MyProject.Forms.frmTaxation
     End Function
 
     Private Sub Закрыть()
         Pr_ZALRODEX_tmp.My.MyProject.Forms.frmTaxation.Close()
-        Pr_ZALRODEX_tmp.My.MyProject.Forms.frmГлавная.Close()
-        Pr_ZALRODEX_tmp.My.MyProject.Forms.frmГлавная = Nothing
+        ЗакрытьГлавную()
     End Sub
 
     Private Function Открыта(Of T As Form)() As T

@@ -15,13 +15,10 @@ Public Class ОтчётыTests
 
     ''' <summary>Нажимает кнопку отчёта в главном окне (настройки из с_Вход) и закрывает окно.</summary>
     Private Sub Нажать(ByVal кнопка As Func(Of frmГлавная, Button))
-        Dim frm As frmГлавная = Pr_ZALRODEX_tmp.My.MyProject.Forms.frmГлавная
         Try
-            frm.Show()
-            кнопка(frm).PerformClick()
+            кнопка(Главная()).PerformClick()
         Finally
-            frm.Close()
-            Pr_ZALRODEX_tmp.My.MyProject.Forms.frmГлавная = Nothing
+            ЗакрытьГлавную()
         End Try
     End Sub
 
