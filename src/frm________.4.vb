@@ -23,6 +23,7 @@ Partial Public Class frmВводЛлот
 #Region "Клик сохранить лот"
     Private Sub btnSave_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnSave.Click
         Dim answer As String
+        dtGrid.EndEdit() : bsGrid.EndEdit()
         answer = m_Save()
 
         If answer = "ПередумалПересохранять" Then

@@ -75,12 +75,11 @@ Partial Public Class frmВводЛлот
                     sumStr = dtGrid.Rows(e.RowIndex).Cells("СуммаОбъем").Value.ToString
                     If sumStr <> "" Then
                         Dim sum = 0D
-                        ' Group total: every ВидыИспользования row whose code shares the first two
-                        ' characters of СуммаОбъем is summed, nulls skipped, and written to the
-                        ' first grid row with that prefix. Example: volumes 2.5 and 1.25 under
-                        ' prefix "14" give 3.75.
+                        ' Group total: every sub-kind row whose СуммаОбъем names the same group (first
+                        ' two characters) is summed, nulls skipped, and written to the first grid row
+                        ' with that prefix. Example: volumes 2.5 and 1.25 under prefix "14" give 3.75.
                         sum = (From row In ds.Tables("ВидыИспользования")
-                                Where row.Field(Of String)("КодВидИсп").Substring(0, 2) = sumStr.Substring(0, 2)
+                                Where row.Field(Of String)("СуммаОбъем") Like sumStr.Substring(0, 2) & "*"
                                 Select row.Field(Of Decimal?)("УстЕжОбъём")).ToList.Sum.Value
 
                         Dim iRow As Integer = (From r As DataGridViewRow In dtGrid.Rows
@@ -185,14 +184,15 @@ Partial Public Class frmВводЛлот
                             dtGrid.Rows(e.RowIndex).Cells(cName).Value = Math.Round(IIf(dtGrid.Columns(e.ColumnIndex).Name.Contains("ед"), value * area, value / area), 2)
 
 
-                            If cName = "Цена_нач_ставка_ед" Then
-                                Price01_ = dtGrid.Rows(e.RowIndex).Cells(cName).Value
+                            Dim edName As String = cName.Replace("лот", "ед")
+                            If edName = "Цена_нач_ставка_ед" Then
+                                Price01_ = dtGrid.Rows(e.RowIndex).Cells(edName).Value
                                 txtbox_Price01.Text = Math.Round(Price01_, 2)
-                            ElseIf cName = "Цена_начальная_ед" Then
-                                Price02_ = dtGrid.Rows(e.RowIndex).Cells(cName).Value
+                            ElseIf edName = "Цена_начальная_ед" Then
+                                Price02_ = dtGrid.Rows(e.RowIndex).Cells(edName).Value
                                 txtbox_Price02.Text = Math.Round(Price02_, 2)
                             Else
-                                Price03_ = dtGrid.Rows(e.RowIndex).Cells(cName).Value
+                                Price03_ = dtGrid.Rows(e.RowIndex).Cells(edName).Value
                                 txtbox_Price03.Text = Math.Round(Price03_, 2)
                             End If
 
@@ -202,11 +202,11 @@ Partial Public Class frmВводЛлот
                     Dim СуммаЦена As String = ""
                     СуммаЦена = dtGrid.Rows(e.RowIndex).Cells("СуммаЦена").Value.ToString
                     ' A row with СуммаЦена belongs to a group: the edited column is summed over
-                    ' the group prefix and written to the first row whose КодВидИсп shares it (the
-                    ' group head), with a zero total shown as blank.
+                    ' the group's sub-kinds and written to the first row whose КодВидИсп shares
+                    ' the prefix (the group head), with a zero total shown as blank.
                     If СуммаЦена <> "" Then
                         Dim valSumm = (From x In ds.Tables("ВидыИспользования")
-                       Where x.Field(Of String)("КодВидИсп").Substring(0, 2) = СуммаЦена.Substring(0, 2)
+                       Where x.Field(Of String)("СуммаЦена") Like СуммаЦена.Substring(0, 2) & "*"
                        Select x.Field(Of Decimal?)(dtGrid.Columns(e.ColumnIndex).Name)).ToList.Sum
 
                         Dim iRow As Integer = (From r As DataGridViewRow In dtGrid.Rows

@@ -32,8 +32,9 @@ Public Class АукционыTests
         Return frm
     End Function
 
-    ''' <summary>Новый лот: площадь 10 га, древесина (строка 001) и рекреация (строка 050) с площадями a1, a2.</summary>
-    Private Function ВвестиЛот(ByVal lots As frmЛоты, ByVal a1 As Decimal, ByVal a2 As Decimal) As frmВводЛлот
+    ''' <summary>Новый лот №1 площадью 10 га. Строка: "КодВидИсп площадь объём ставка начальная аукцион"
+    ''' (цены в режиме ed, "-" пропускает ячейку); ввод по ячейкам, как у пользователя.</summary>
+    Private Function ВвестиЛот(ByVal lots As frmЛоты, ByVal ed As String, ParamArray строки() As String) As frmВводЛлот
         lots.btn_Добавить.PerformClick()
         Dim f As frmВводЛлот = Application.OpenForms.OfType(Of frmВводЛлот).Single()
         Application.DoEvents() ' грид отрисован: нули показаны пустыми, как у пользователя
@@ -42,20 +43,26 @@ Public Class АукционыTests
         f.cmbox_WinnerMode.SelectedValue = "02"
         f.cmbox_Org.Text = "ООО Лес"
         f.txtbox_Sqrl.Text = "10"
-        f.cmbox_Ed.SelectedItem = "За единицу измерения"
-        Dim r = Function(code As String) f.dtGrid.Rows.Cast(Of DataGridViewRow).First(Function(x) x.Cells("КодВидИсп").Value = code)
-        For Each v In {New Object() {"01000000", a1, 300D, 100D, 120D, 150D}, New Object() {"41000000", a2, 0D, 200D, 250D, 300D}}
-            For Each c In {"Площадь_га", "УстЕжОбъём", "Цена_нач_ставка_ед", "Цена_начальная_ед", "Цена_аукциона_ед"}.Zip(v.Skip(1), Function(n, x) New With {n, x})
-                If c.x = 0 Then Continue For
-                f.dtGrid.CurrentCell = r(v(0)).Cells(c.n) ' щелчок по ячейке, ввод числа, Enter
-                f.dtGrid.BeginEdit(True)
-                f.dtGrid.EditingControl.Text = c.x.ToString
+        f.cmbox_Ed.SelectedItem = ed
+        Dim pf As String = IIf(ed = "За лот", "лот", "ед")
+        Dim cols = {"Площадь_га", "УстЕжОбъём", "Цена_нач_ставка_" & pf, "Цена_начальная_" & pf, "Цена_аукциона_" & pf}
+        For Each s In строки
+            Dim w = s.Split(" "c)
+            For i = 1 To w.Length - 1
+                If w(i) = "-" Then Continue For
+                f.dtGrid.CurrentCell = f.dtGrid.Rows.Cast(Of DataGridViewRow).First(Function(x) x.Cells("КодВидИсп").Value = w(0)).Cells(cols(i - 1))
+                f.dtGrid.BeginEdit(True) ' щелчок по ячейке, ввод числа, Enter
+                f.dtGrid.EditingControl.Text = w(i)
                 f.dtGrid.EndEdit()
                 Application.DoEvents()
             Next
         Next
         f.btnSave.PerformClick()
         Return f
+    End Function
+
+    Private Function ВвестиЛот(ByVal lots As frmЛоты, ByVal a1 As Decimal, ByVal a2 As Decimal) As frmВводЛлот
+        Return ВвестиЛот(lots, "За единицу измерения", $"01000000 {a1} 300 100 120 150", $"41000000 {a2} - 200 250 300")
     End Function
 
     <Fact>
@@ -139,6 +146,39 @@ Public Class АукционыTests
             lots.Close()
         End Try
     End Sub
+    ''' <summary>Новый лот (ВвестиЛот) в аукционе 7 лесничества 01; формы закрываются.</summary>
+    Private Sub ЛотВАукционе(ByVal ed As String, ParamArray строки() As String)
+        Init() : Settings("50", "01")
+        Sql("INSERT INTO Аукционы VALUES('2023','50','01','2023-09-18 00:00:00','7','');")
+        Dim lots As frmЛоты = ОткрытьЛоты("01")
+        Try
+            ВвестиЛот(lots, ed, строки)
+        Finally
+            For Each x In Application.OpenForms.OfType(Of frmВводЛлот).ToList() : x.Close() : Next
+            lots.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub Лот_ОдинВид_СохранёнСПервогоНажатия()
+        ЛотВАукционе("За лот", "01000000 6 60 18000 21000 21000")
+        Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
+        Assert.Equal("01000000|6.0|60.0|18000.0|300.0", Sql("SELECT КодВидИсп, Площадь_га, УстЕжОбъём, Цена_нач_ставка_лот, Цена_нач_ставка_ед FROM ВидыИспользования;"))
+    End Sub
+
+    <Fact>
+    Public Sub Лот_ЗаЕдиницу_ЦеныЕдИзСтроки()
+        ЛотВАукционе("За единицу измерения", "01000000 6 60 300 350 350")
+        Assert.Equal("300.0|350.0|350.0|18000.0|21000.0|21000.0", Sql("SELECT Цена_нач_ставка_ед, Цена_начальная_ед, Цена_аукциона_ед, Цена_нач_ставка_лот, Цена_начальная_лот, Цена_аукциона_лот FROM Лоты;"))
+    End Sub
+
+    <Fact>
+    Public Sub Лот_Группа_ГоловаСуммируетТолькоПодвиды()
+        ЛотВАукционе("За лот", "14000000 3", "14010000 2 100 1000", "14020000 1 50 500")
+        Assert.Equal("150.0|1500.0", Sql("SELECT УстЕжОбъём, Цена_нач_ставка_лот FROM ВидыИспользования WHERE КодВидИсп='14000000';"))
+        Assert.Equal("1500.0", Sql("SELECT Цена_нач_ставка_лот FROM Лоты;"))
+    End Sub
+
     <Fact>
     Public Sub Объединение_ДваЛесничества_ВЦентральныйАукцион()
         Init() : Settings("50", "00")
