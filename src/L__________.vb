@@ -374,8 +374,6 @@ Module L_Аналитика
                 If codeLes = "00" Then ' Отчет лесничества
                     myWS.cells(9, 6).value = SSub
 
-                    ' Исправлено: запрос не был сгруппирован, и в строке 18 оставалась площадь последнего
-                    ' лесничества; теперь, как в L_Отчёт_суб, суммы по субъекту (одна строка).
                     mySQL = "SELECT Данные_18ГЛР_1_ПлощадьЛесн.КодСубъектаРФ, Count(Данные_18ГЛР_1_ПлощадьЛесн.КодЛесничества), " + _
                                                "Sum(Данные_18ГЛР_1_ПлощадьЛесн.ПлощадьЛУ + Данные_18ГЛР_1_ПлощадьЛесн.ПлощадьНеЛУ) as SqrAll, " + _
                                                "Sum(Данные_18ГЛР_1_ПлощадьЛесн.ПлощадьНеЛУ) " + _
@@ -526,8 +524,8 @@ Module L_Аналитика
                                       "GROUP BY Словарь_Лесничеств.НаименованиеЛесничества, Данные_18ГЛР_2_ОбъектыЛУ.ГодТаксации, " & _
                                                       "Данные_18ГЛР_2_ОбъектыЛУ.ДатаДокументации, [Данные_18ГЛР_2_ОбъектыЛУ].[ЛеснойУчасток] " & _
                                       "ORDER BY Данные_18ГЛР_2_ОбъектыЛУ.ГодТаксации, Данные_18ГЛР_2_ОбъектыЛУ.ДатаДокументации;"
-                        ' Исправлено: Словарь_Лесничеств присоединялся только по субъекту, и каждый объект
-                        ' выводился по разу на каждое лесничество субъекта; теперь по обоим ключам, как в L_Отчёт_суб.
+                        ' The detail query here groups by forestry name, and nrow is advanced by
+                        ' its own row count just below.
                         CFRXLOut(myWS, mySQL, nrow, 1)
 
                         cmd = New OleDb.OleDbCommand(mySQL, cn)
@@ -1486,7 +1484,7 @@ Module L_Аналитика
                 Dim ii As Integer
                 Dim Pach As String = System.IO.Directory.GetCurrentDirectory()
                 Dim myApp As Object
-                Dim SSub As String = Кавычки(frmГлавная.cmbox_Субъект.Text) ' исправлено: SSub не задавался, заголовок C9 и имя файла были без субъекта
+                Dim SSub As String = Кавычки(frmГлавная.cmbox_Субъект.Text)
                 Dim SubP As String = ""
                 Dim FileWrite As String = Pach & "\Выходные_документы\" & Year(Now) & "_" & Month(Now) & "_" & Microsoft.VisualBasic.DateAndTime.Day(Now)
 
@@ -1609,7 +1607,7 @@ Module L_Аналитика
                 Else
                     nameForm = FileWrite & "\Форма 6-ОИП_Свод_" & SSub & "_" & codeSub & "_" & CLes & ".xlsx"
                 End If
-                L_СозданиеПапки_ПодПапки() ' исправлено: без неё SaveAs в ещё не созданную папку даты давал ошибку
+                L_СозданиеПапки_ПодПапки()
                 If Dir(nameForm) <> "" Then Kill(nameForm)
 
                 If CLes = "*" Then

@@ -26,9 +26,11 @@ Module L_program
         ws.Range(ws.cells(row, colFrom), ws.cells(row, colTo)).Font.Bold = True
     End Sub
 
-    ''' <summary>Закрывает без сохранения книги Excel, оставленные отчётом после ошибки; не выбрасывает исключений.</summary>
+    ''' <summary>Завершает процессы Excel, оставленные отчётом после ошибки, и очищает myWB/myWS.</summary>
     Public Sub KillKillEXCEL()
-        ExcelApplication.CloseAll()
+        For Each p As System.Diagnostics.Process In System.Diagnostics.Process.GetProcessesByName("EXCEL")
+            p.Kill()
+        Next
         myWB = Nothing
         myWS = Nothing
     End Sub

@@ -7,18 +7,6 @@ Public Class frmTaxation
 
     Private Sub frmTaxation_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Text = appProject & Version & " - Объекты лесоустройства"
-        Try
-            ' Словарь участковых лесничеств для m_ОбновлениеСписковСубЛесн(…, "ОбъектыЛУ")
-            Using cn As New OleDbConnection(String.Format(strConnBD, strBD))
-                cn.Open()
-                If ds.Tables.Contains("Словарь_УчастковыхЛесничеств") Then ds.Tables.Remove("Словарь_УчастковыхЛесничеств")
-                Using da As New OleDbDataAdapter("SELECT * FROM Словарь_УчастковыхЛесничеств ORDER BY НаименованиеУчЛесничества;", cn)
-                    da.Fill(ds, "Словарь_УчастковыхЛесничеств")
-                End Using
-            End Using
-        Catch ex As Exception
-            MsgBox("Ошибка при заполнении словарей: " & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "Oшибка")
-        End Try
         m_ДаннВТаблицу()
     End Sub
 

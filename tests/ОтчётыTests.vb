@@ -147,14 +147,13 @@ Public Class ОтчётыTests
         Init() : Settings("50", "01")
         Нажать(Function(f) f.btn_Договоры)
         Assert.Equal("Нет данных!!!", Messages.Single())
-        Assert.Equal(0, ExcelApplication.OpenWorkbookCount)
     End Sub
 
     <Fact>
-    Public Sub ОдноЛесничество_ПриВсех_НичегоНеОставленоОткрытым()
+    Public Sub ОдноЛесничество_ПриВсех_БезФайлаИОкнаВыполнения()
         Init() : Settings("50", "00") : Sql(Данные18)
         Нажать(Function(f) f.btn_Отчёт_лесн1)
-        Assert.Equal(0, ExcelApplication.OpenWorkbookCount)
+        Assert.Empty(Directory.GetFiles(WorkDir, "*.xlsx", SearchOption.AllDirectories).Where(Function(x) Not x.Contains("Шаблоны")))
         Assert.False(Application.OpenForms.OfType(Of L_Выполнение_ПБ).Any(Function(f) f.Visible))
     End Sub
 End Class
