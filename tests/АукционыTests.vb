@@ -61,9 +61,20 @@ Public Class АукционыTests
         Return f
     End Function
 
-    Private Function ВвестиЛот(ByVal lots As frmЛоты, ByVal a1 As Decimal, ByVal a2 As Decimal) As frmВводЛлот
-        Return ВвестиЛот(lots, "За единицу измерения", $"01000000 {a1} 300 100 120 150", $"41000000 {a2} - 200 250 300")
-    End Function
+    ''' <summary>Новый лот (ВвестиЛот) в аукционе 7 лесничества 01; открыт проверяет, пока формы
+    ''' открыты, затем формы закрываются.</summary>
+    Private Sub ЛотВАукционе(ByVal ed As String, ByVal строки As String(), Optional ByVal открыт As Action(Of frmЛоты, frmВводЛлот) = Nothing)
+        Init() : Settings("50", "01")
+        Sql("INSERT INTO Аукционы VALUES('2023','50','01','2023-09-18 00:00:00','7','');")
+        Dim lots As frmЛоты = ОткрытьЛоты("01")
+        Try
+            Dim f As frmВводЛлот = ВвестиЛот(lots, ed, строки)
+            If открыт IsNot Nothing Then открыт(lots, f)
+        Finally
+            For Each x In Application.OpenForms.OfType(Of frmВводЛлот).ToList() : x.Close() : Next
+            lots.Close()
+        End Try
+    End Sub
 
     <Fact>
     Public Sub Аукцион_ВведёнИзСписка_НайденВТаблице()
@@ -99,11 +110,7 @@ Public Class АукционыTests
 
     <Fact>
     Public Sub Лот_ДваВидаИспользования_Сохранён_ЧитаетсяПриИзменении()
-        Init() : Settings("50", "01")
-        Sql("INSERT INTO Аукционы VALUES('2023','50','01','2023-09-18 00:00:00','7','');")
-        Dim lots As frmЛоты = ОткрытьЛоты("01")
-        Try
-            Dim f As frmВводЛлот = ВвестиЛот(lots, 6D, 4D)
+        ЛотВАукционе("За единицу измерения", {"01000000 6 300 100 120 150", "41000000 4 - 200 250 300"}, Sub(lots, f)
             Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
             Assert.False(f.Visible)
             Assert.True(lots.Visible)
@@ -123,58 +130,32 @@ Public Class АукционыTests
             Dim areas = f.dtGrid.Rows.Cast(Of DataGridViewRow).Where(Function(x) Not IsDBNull(x.Cells("Площадь_га").Value) AndAlso x.Cells("Площадь_га").Value <> 0) _
                 .Select(Function(x) x.Cells("КодВидИсп").Value & "=" & x.Cells("Площадь_га").Value).ToList()
             Assert.Equal({"01000000=6", "41000000=4"}, areas)
-            f.Close()
-        Finally
-            For Each x In Application.OpenForms.OfType(Of frmВводЛлот).ToList() : x.Close() : Next
-            lots.Close()
-        End Try
+        End Sub)
     End Sub
 
     <Fact>
     Public Sub Лот_ВидыИспользованияБольшеПлощади_Отказ()
-        Init() : Settings("50", "01")
-        Sql("INSERT INTO Аукционы VALUES('2023','50','01','2023-09-18 00:00:00','7','');")
-        Dim lots As frmЛоты = ОткрытьЛоты("01")
-        Try
-            Dim f As frmВводЛлот = ВвестиЛот(lots, 6D, 6D)
-            Assert.Contains(Messages, Function(m) m.Contains("Общая площадь по лоту меньше, чем сумма площадей видов использования"))
-            Assert.True(f.Visible)
-            Assert.Equal("0", Sql("SELECT Count(*) FROM Лоты;"))
-            f.Close()
-        Finally
-            For Each x In Application.OpenForms.OfType(Of frmВводЛлот).ToList() : x.Close() : Next
-            lots.Close()
-        End Try
-    End Sub
-    ''' <summary>Новый лот (ВвестиЛот) в аукционе 7 лесничества 01; формы закрываются.</summary>
-    Private Sub ЛотВАукционе(ByVal ed As String, ParamArray строки() As String)
-        Init() : Settings("50", "01")
-        Sql("INSERT INTO Аукционы VALUES('2023','50','01','2023-09-18 00:00:00','7','');")
-        Dim lots As frmЛоты = ОткрытьЛоты("01")
-        Try
-            ВвестиЛот(lots, ed, строки)
-        Finally
-            For Each x In Application.OpenForms.OfType(Of frmВводЛлот).ToList() : x.Close() : Next
-            lots.Close()
-        End Try
+        ЛотВАукционе("За единицу измерения", {"01000000 6 300 100 120 150", "41000000 6 - 200 250 300"}, Sub(lots, f) Assert.True(f.Visible))
+        Assert.Contains(Messages, Function(m) m.Contains("Общая площадь по лоту меньше, чем сумма площадей видов использования"))
+        Assert.Equal("0", Sql("SELECT Count(*) FROM Лоты;"))
     End Sub
 
     <Fact>
     Public Sub Лот_ОдинВид_СохранёнСПервогоНажатия()
-        ЛотВАукционе("За лот", "01000000 6 60 18000 21000 21000")
+        ЛотВАукционе("За лот", {"01000000 6 60 18000 21000 21000"})
         Assert.True(Messages.Count = 0, String.Join(" | ", Messages))
         Assert.Equal("01000000|6.0|60.0|18000.0|300.0", Sql("SELECT КодВидИсп, Площадь_га, УстЕжОбъём, Цена_нач_ставка_лот, Цена_нач_ставка_ед FROM ВидыИспользования;"))
     End Sub
 
     <Fact>
     Public Sub Лот_ЗаЕдиницу_ЦеныЕдИзСтроки()
-        ЛотВАукционе("За единицу измерения", "01000000 6 60 300 350 350")
+        ЛотВАукционе("За единицу измерения", {"01000000 6 60 300 350 350"})
         Assert.Equal("300.0|350.0|350.0|18000.0|21000.0|21000.0", Sql("SELECT Цена_нач_ставка_ед, Цена_начальная_ед, Цена_аукциона_ед, Цена_нач_ставка_лот, Цена_начальная_лот, Цена_аукциона_лот FROM Лоты;"))
     End Sub
 
     <Fact>
     Public Sub Лот_Группа_ГоловаСуммируетТолькоПодвиды()
-        ЛотВАукционе("За лот", "14000000 3", "14010000 2 100 1000", "14020000 1 50 500")
+        ЛотВАукционе("За лот", {"14000000 3", "14010000 2 100 1000", "14020000 1 50 500"})
         Assert.Equal("150.0|1500.0", Sql("SELECT УстЕжОбъём, Цена_нач_ставка_лот FROM ВидыИспользования WHERE КодВидИсп='14000000';"))
         Assert.Equal("1500.0", Sql("SELECT Цена_нач_ставка_лот FROM Лоты;"))
     End Sub
