@@ -1434,7 +1434,7 @@ Module m_Functions
                             strLesCh = dtview.Rows(fld).Cells(2).Value.ToString 'в каждом отмеченном аукционе свой код лесничества
                             ' An auction whose lot numbers already occur in the central auction is
                             ' not merged.
-                            commandСount.CommandText = $"SELECT * FROM (SELECT КодЛесничества, Лот_Номер FROM Лоты WHERE Год=? AND КодСубъектаРФ=? AND КодЛесничестваАук='00' AND Аукцион_Дата={dateConvert(dtAuk_Mn)} AND Аукцион_Номер=?)  AS Tbl_Mn INNER JOIN (SELECT КодЛесничества, Лот_Номер FROM Лоты WHERE Год=? AND КодСубъектаРФ=? AND КодЛесничестваАук=? AND Аукцион_Дата={dateConvert(dtAuk_Mn)} AND Аукцион_Номер=?)  AS Tbl_In ON (Tbl_Mn.Лот_Номер = Tbl_In.Лот_Номер);"
+                            commandСount.CommandText = $"SELECT * FROM (SELECT КодЛесничества, Лот_Номер FROM Лоты WHERE Год=? AND КодСубъектаРФ=? AND КодЛесничестваАук='00' AND Аукцион_Дата={dateConvert(dtAuk_Mn)} AND Аукцион_Номер=?)  AS Tbl_Mn INNER JOIN (SELECT КодЛесничества, Лот_Номер FROM Лоты WHERE Год=? AND КодСубъектаРФ=? AND КодЛесничестваАук=? AND Аукцион_Дата={dateConvert(dtview.Rows(fld).Cells(4).Value.ToString)} AND Аукцион_Номер=?)  AS Tbl_In ON (Tbl_Mn.Лот_Номер = Tbl_In.Лот_Номер);"
                             commandСount.Parameters.Clear()
                             commandСount.Parameters.AddWithValue("@year1", codeYear)
                             commandСount.Parameters.AddWithValue("@sub1", codeSub)
@@ -1442,7 +1442,7 @@ Module m_Functions
                             commandСount.Parameters.AddWithValue("@year2", codeYear)
                             commandСount.Parameters.AddWithValue("@sub2", codeSub)
                             commandСount.Parameters.AddWithValue("@les2", strLesCh)
-                            commandСount.Parameters.AddWithValue("@auk2", aukName_Mn)
+                            commandСount.Parameters.AddWithValue("@auk2", dtview.Rows(fld).Cells(5).Value.ToString)
                             If commandСount.ExecuteScalar = 0 Then
                                 ' A second check compares forest and lot-number pairs between the
                                 ' central auction and the checked one. Only when none match are
@@ -1458,11 +1458,11 @@ Module m_Functions
                                     ' central number. The source auction row is deleted
                                     ' afterwards. There is no transaction, so lots moved before a
                                     ' failure stay moved.
-                                    commandСount.CommandText = $"UPDATE Лоты SET КодЛесничестваАук='00', Аукцион_Дата={dateConvert(dtAuk_Mn)}, Аукцион_Номер=? WHERE КодЛесничестваАук=? AND Аукцион_Дата={dateConvert(dtAuk_Mn)} AND Аукцион_Номер=?"
+                                    commandСount.CommandText = $"UPDATE Лоты SET КодЛесничестваАук='00', Аукцион_Дата={dateConvert(dtAuk_Mn)}, Аукцион_Номер=? WHERE КодЛесничестваАук=? AND Аукцион_Дата={dateConvert(dtview.Rows(fld).Cells(4).Value.ToString)} AND Аукцион_Номер=?"
                                     commandСount.Parameters.Clear()
                                     commandСount.Parameters.AddWithValue("@aukNew", aukName_Mn)
                                     commandСount.Parameters.AddWithValue("@les", dtview.Rows(fld).Cells(2).Value.ToString)
-                                    commandСount.Parameters.AddWithValue("@auk", aukName_Mn)
+                                    commandСount.Parameters.AddWithValue("@auk", dtview.Rows(fld).Cells(5).Value.ToString)
                                     commandСount.ExecuteNonQuery()
                                     'Пробуем удалить выделенный Аукцион
                                     commandСount.CommandText = $"DELETE FROM Аукционы WHERE КодЛесничества=? AND Аукцион_Дата={dateConvert(dtview.Rows(fld).Cells(4).Value.ToString)} AND Аукцион_Номер=?"
