@@ -963,9 +963,14 @@ Module m_Functions
 
                         Catch ex As Exception
                             MsgBox(ex.Message)
+                            res = ex.Message
                             If res.Length > 0 Then
                                 WriterTXT(fileProtocol, $"{"Ошибка:"}{"".PadLeft(11, " ")}{res}", True)
                             End If
+                            lstbox_Files.Items(idxFile) = "(ошибка) " + lstbox_Files.Items(idxFile)
+                            res = ""
+                            notCatch_ = True
+                            Continue For
                         End Try
                     End Using
 

@@ -73,6 +73,8 @@ Public Class ГлавнаяTests
         Sql("UPDATE с_Вход SET КодСубъектаРФ='33';", Path.Combine(Startup, "Загрузка", "2_чужой.dat"))
         File.Copy(own, Path.Combine(Startup, "Загрузка", "3_код.mdb"))
         Sql("UPDATE с_Версия SET КодБазы='99';", Path.Combine(Startup, "Загрузка", "3_код.mdb"))
+        File.Copy(own, Path.Combine(Startup, "Загрузка", "4_старый.dat")) ' лесничество 02, таблица без столбца: вставка не выполняется
+        Sql("UPDATE с_Вход SET КодЛесничества='02'; ALTER TABLE Данные_18ГЛР_3_ПлощадьЛУ DROP COLUMN Актуализация;", Path.Combine(Startup, "Загрузка", "4_старый.dat"))
 
         Init() ' вторая копия программы: пустая база
         Settings("50", "00")
@@ -80,11 +82,12 @@ Public Class ГлавнаяTests
             imp.Show()
             imp.btn_Импорт.PerformClick()
             Dim items = imp.lstbox_Files.Items.Cast(Of String).OrderBy(Function(s) s.Substring(s.IndexOf("  ") + 2)).ToList()
-            Assert.Equal({"(успешно)  1_свой.dat", " 2_чужой.dat", "(ошибка)  3_код.mdb"}, items)
+            Assert.Equal({"(успешно)  1_свой.dat", " 2_чужой.dat", "(ошибка)  3_код.mdb", "(ошибка)  4_старый.dat"}, items)
         End Using
         Assert.Equal("50|01|Участок|80.0", Sql("SELECT d.КодСубъектаРФ, d.КодЛесничества, d.ЛеснойУчасток, l.ПлощадьЛУ FROM Данные_18ГЛР_2_ОбъектыЛУ d JOIN Данные_18ГЛР_1_ПлощадьЛесн l USING (КодСубъектаРФ, КодЛесничества);"))
         Assert.Equal("50.0", Sql("SELECT [1_Разряд] FROM Данные_18ГЛР_3_ПлощадьЛУ;"))
         Assert.Contains("не является файлом АРМ 18 ГЛР", File.ReadAllText(fileProtocol, System.Text.Encoding.GetEncoding(1251)))
+        Assert.Contains("Ошибка:", File.ReadAllText(fileProtocol, System.Text.Encoding.GetEncoding(1251)))
         Assert.Contains("При импорте были ошибки, подробнее в ПротоколЗагрузки.", Messages)
     End Sub
 
