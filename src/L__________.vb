@@ -1545,6 +1545,7 @@ Module L_Аналитика
                     "(Договоры.НомерДоговора = ОбъемыЗаготовкиДревесины.НомерДоговора) AND " +
                     "(Договоры.КодЛесничества = ОбъемыЗаготовкиДревесины.КодЛесничества) AND " +
                     "(Договоры.КодСубъектаРФ = ОбъемыЗаготовкиДревесины.КодСубъектаРФ) " +
+                    "WHERE Договоры.КодСубъектаРФ=? AND (?='*' OR Договоры.КодЛесничества=?) " +
                     "GROUP BY ОбъемыЗаготовкиДревесины.КодВидИcпользованияЛесов, 10, 0, Договоры.КодВидПраваПользования " +
                     "HAVING(((ОбъемыЗаготовкиДревесины.КодВидИcпользованияЛесов) = '01000')) " +
                     "UNION " +
@@ -1561,6 +1562,7 @@ Module L_Аналитика
                     "(Договоры.НомерДоговора = ОбъемыЗаготовкиНеДревесины.НомерДоговора) AND " +
                     "(Договоры.КодЛесничества = ОбъемыЗаготовкиНеДревесины.КодЛесничества) AND " +
                     "(Договоры.КодСубъектаРФ = ОбъемыЗаготовкиНеДревесины.КодСубъектаРФ) " +
+                    "WHERE Договоры.КодСубъектаРФ=? AND (?='*' OR Договоры.КодЛесничества=?) " +
                     "GROUP BY Val(Left([КодВидИcпользованияЛесов],3)), " +
                     "Договоры.КодВидПраваПользования) as L_6_ОИП_Свод " +
                     "WHERE (((L_6_ОИП_Свод.КодВидПраваПользования)='{0}'));"
@@ -1573,14 +1575,14 @@ Module L_Аналитика
                 "(Договоры.НомерДоговора = ОбъемыЗаготовкиНеДревесины.НомерДоговора) AND " +
                 "(Договоры.КодЛесничества = ОбъемыЗаготовкиНеДревесины.КодЛесничества) AND " +
                 "(Договоры.КодСубъектаРФ = ОбъемыЗаготовкиНеДревесины.КодСубъектаРФ) " +
-                "WHERE (((Договоры.КодВидПраваПользования)='{0}'));"
+                "WHERE (((Договоры.КодВидПраваПользования)='{0}')) AND Договоры.КодСубъектаРФ=? AND (?='*' OR Договоры.КодЛесничества=?);"
 
-                ' Counts all contracts with one right-of-use code and sums their area for the
-                ' totals row.
+                ' Counts the subject's contracts (of the forestry, unless CLes is "*") with one
+                ' right-of-use code and sums their area for the totals row.
                 Dim mySql_3_КолДог = "SELECT Count(Договоры.НомерДоговора) AS [Count-НомерДоговора], " +
                 "Sum(Договоры.SqrAll) AS [Sum-SqrAll] " +
                 " FROM Договоры " +
-                " WHERE (((Договоры.КодВидПраваПользования)='{0}'));"
+                " WHERE (((Договоры.КодВидПраваПользования)='{0}')) AND Договоры.КодСубъектаРФ=? AND (?='*' OR Договоры.КодЛесничества=?);"
 
                 If CLes <> "*" Then
                     ' SubP collects the names of forestries listed in с_Вход. Each name is
@@ -1683,6 +1685,7 @@ Module L_Аналитика
                         ' SELECT, so both halves must keep the same column order. The outer WHERE
                         ' receives k + 1, giving '1' for Аренда, '2' for ПБП and '3' for БП.
                         cmd = New OleDb.OleDbCommand(qwr, cn)
+                        For Each prm As String In {CSub, CLes, CLes, CSub, CLes, CLes} : cmd.Parameters.AddWithValue("@p", prm) : Next
                         rdr = cmd.ExecuteReader()
 
                         ' Each union row is matched by row code against column 3 of the sheet's
@@ -1721,6 +1724,7 @@ Module L_Аналитика
                         ' Сумма прочих пользований
                         qwr = String.Format(mySql_2_НедревСумма, k + 1)
                         cmd = New OleDb.OleDbCommand(qwr, cn)
+                        For Each prm As String In {CSub, CLes, CLes} : cmd.Parameters.AddWithValue("@p", prm) : Next
                         rdr = cmd.ExecuteReader()
                         While rdr.Read
                             ' The totals row is start row + 42, so row 55 on Аренда and row 47 on
@@ -1732,10 +1736,11 @@ Module L_Аналитика
                         ' договоров и площадь договоров
                         qwr = String.Format(mySql_3_КолДог, k + 1)
                         cmd = New OleDb.OleDbCommand(qwr, cn)
+                        For Each prm As String In {CSub, CLes, CLes} : cmd.Parameters.AddWithValue("@p", prm) : Next
                         rdr = cmd.ExecuteReader()
                         While rdr.Read
-                            ' Count and area here cover every contract with this right-of-use
-                            ' code, not only those matched to rows above.
+                            ' Count and area here cover every selected contract with this
+                            ' right-of-use code, not only those matched to rows above.
                             myWS.cells(nameRowNachList(k) + 42, 4).value = rdr(0)
                             myWS.cells(nameRowNachList(k) + 42, 5).value = rdr(1)
                         End While
