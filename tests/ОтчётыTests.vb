@@ -167,6 +167,7 @@ Public Class ОтчётыTests
     Public Sub ОдноЛесничество_ПриВсех_БезФайлаИОкнаВыполнения()
         Init() : Settings("50", "00") : Sql(Данные18)
         Нажать(Function(f) f.btn_Отчёт_лесн1)
+        Нажать(Function(f) f.btn_Отчёт_уч_лесн)
         Assert.Empty(Directory.GetFiles(WorkDir, "*.xlsx", SearchOption.AllDirectories).Where(Function(x) Not x.Contains("Шаблоны")))
         Assert.False(Application.OpenForms.OfType(Of L_Выполнение_ПБ).Any(Function(f) f.Visible))
     End Sub
