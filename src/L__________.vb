@@ -1311,6 +1311,7 @@ Module L_Аналитика
                         While rdrVid.Read
                             n4 = n4 + 1
                         End While
+                        rdrVid.Close()
                         ' A lot with no non-zero use rows writes nothing and leaves nrow on the
                         ' row after the lot.
                         If n4 <> 0 Then CFRXLOut(myWS, mySQL, nrow, 8)
@@ -1432,6 +1433,7 @@ Module L_Аналитика
                         While rdrVid.Read
                             n4 = n4 + 1
                         End While
+                        rdrVid.Close()
                         If n4 <> 0 Then CFRXLOut(myWS, mySQL, nrow, 8)
                         nrow = nrow + n4
                     End While

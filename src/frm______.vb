@@ -8,10 +8,9 @@ Public Class frmИмпорт
         Dim files = From file In
                  Directory.EnumerateFiles(Application.StartupPath & "\Загрузка")
                      Select file
-        ' EndsWith here is case-sensitive, so files ending in upper-case .MDB or .DAT are not
-        ' listed.
+        ' The extension is compared in lower case, so .MDB and .DAT files are listed too.
         Dim fileList = (From file In files
-                           Where file.ToString.EndsWith(".mdb") Or file.ToString.EndsWith(".dat") Select file).ToList
+                           Where file.ToString.ToLower.EndsWith(".mdb") Or file.ToString.ToLower.EndsWith(".dat") Select file).ToList
 
         txtbox_NamePath.Text = "\Загрузка"
         For Each filename As String In fileList

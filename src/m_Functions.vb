@@ -557,13 +557,14 @@ Module m_Functions
                 Dim cmd As New OleDbCommand
                 cmd.Connection = cn
                 cmd.Transaction = ot 'транзакция
+                Dim oSourceConn As OleDbConnection = Nothing
 
                 Try
                     ' With HDR=YES the first row of each sheet is read as column names. The names
                     ' from GetColumns must therefore appear as headers on sheets named exactly
                     ' like the target tables.
                     Dim sConn As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & OFD.FileName & ";Extended Properties=""Excel 8.0;HDR=YES;"""
-                    Dim oSourceConn As New OleDbConnection(sConn)
+                    oSourceConn = New OleDbConnection(sConn)
                     oSourceConn.Open()
                     Dim strTable As String
                     'Для каждого элемента из словаря будет производить загрузка из файла словаря в таблицу с именем Values
@@ -624,7 +625,9 @@ Module m_Functions
                 Catch ex As Exception
                     ot.Rollback()
                     MsgBox(ex.Message)
+                    Exit Sub
                 Finally
+                    If oSourceConn IsNot Nothing Then oSourceConn.Close()
                     cn.Close()
                     cmd.Dispose()
                 End Try
@@ -832,9 +835,8 @@ Module m_Functions
         Try
             ' Truncates the load protocol at the start of each run. All later writes append to it.
             WriterTXT(fileProtocol, "", False) 'Очищаем файл
-            ' Only files ending in ".mdb" or ".dat" are taken. EndsWith is case-sensitive here, so
-            ' a file ending in ".MDB" is ignored.
-            Dim files As List(Of String) = System.IO.Directory.EnumerateFiles(Application.StartupPath & "\Загрузка").Select(Function([file]) [file]).Where(Function([file] As String) [file].ToString().EndsWith(".mdb") Or [file].ToString().EndsWith(".dat")).ToList()
+            ' Only files ending in ".mdb" or ".dat" are taken, in any case, as in the form's list.
+            Dim files As List(Of String) = System.IO.Directory.EnumerateFiles(Application.StartupPath & "\Загрузка").Select(Function([file]) [file]).Where(Function([file] As String) [file].ToString().ToLower().EndsWith(".mdb") Or [file].ToString().ToLower().EndsWith(".dat")).ToList()
 
             If files.Count = 0 Then
                 res = "В папке Загрузка нет данных для импорта."
@@ -997,9 +999,11 @@ Module m_Functions
         Catch ex As Exception
             MsgBox("Ошибка Импорт: " & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "Oшибка")
         Finally
-            ' This block also runs after the early Exit Sub paths above, so a summary box is shown
-            ' even when no file was processed.
-            If notCatch_ Then
+            ' This block also runs after the early Exit Sub paths above; their text is shown
+            ' instead of the summary.
+            If res.Length > 0 Then
+                MsgBox(res, MsgBoxStyle.Information, "Импорт")
+            ElseIf notCatch_ Then
                 MsgBox("При импорте были ошибки, подробнее в ПротоколЗагрузки.", MsgBoxStyle.Information, "Импорт")
                 If Not IO.File.Exists(fileProtocol) Then MsgBox("Файл ПротоколЗагрузки.txt почему-то не существует!", MsgBoxStyle.Exclamation, "Ошибки")
             Else

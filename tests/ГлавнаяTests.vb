@@ -53,6 +53,11 @@ Public Class ГлавнаяTests
             Directory.CreateDirectory(Path.Combine(Startup, d))
         Next
         Init()
+        Using imp As New frmИмпорт ' пустая папка Загрузка
+            imp.Show()
+            imp.btn_Импорт.PerformClick()
+        End Using
+        Assert.Equal({"В папке Загрузка нет данных для импорта."}, Messages)
         Settings("50", "01")
         Объект("01", "80", "50", "20", "10")
         Dim frm = Главная()
