@@ -72,7 +72,7 @@ Partial Public Class frmВводЛлот
             sender.Text = Math.Round(num, 2)
         ElseIf sender.Name = "txtbox_Sqrl" Then
             sender.Text = Math.Round(num, 4)
-            If sender.Text.ToString <> "" Or sender.Text.ToString = "" Then
+            If CDec(sender.Text) > 0 Then
                 If Not String.IsNullOrEmpty(txtbox_Price21.Text) Then txtbox_Price11.Text = Math.Round(txtbox_Price21.Text / sender.Text, 2)
                 If Not String.IsNullOrEmpty(txtbox_Price22.Text) Then txtbox_Price12.Text = Math.Round(txtbox_Price22.Text / sender.Text, 2)
                 If Not String.IsNullOrEmpty(txtbox_Price23.Text) Then txtbox_Price13.Text = Math.Round(txtbox_Price23.Text / sender.Text, 2)

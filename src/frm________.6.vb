@@ -108,7 +108,7 @@ Partial Public Class frmВводЛлот
                                 Decimal.TryParse(dtGrid.Rows(e.RowIndex).Cells(v & postFix).Value, value1)
                                 Dim value2 = 0D
                                 Decimal.TryParse(dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value, value2)
-                                dtGrid.Rows(e.RowIndex).Cells(v & cPF).Value = Math.Round(value1 / value2, 2)
+                                If value2 <> 0 Then dtGrid.Rows(e.RowIndex).Cells(v & cPF).Value = Math.Round(value1 / value2, 2)
 
                             End If
                             ' Only top-level rows, whose code ends in "000000", feed the summary

@@ -154,6 +154,18 @@ Public Class АукционыTests
     End Sub
 
     <Fact>
+    Public Sub Лот_ЗаЛот_НулевойОбъёмИПустаяПлощадь_БезДеленияНаНоль()
+        ЛотВАукционе("За лот", {"01000000 6 60 18000 21000 21000", "01000000 - 0"}, Sub(lots, f)
+            Assert.True(Messages.All(Function(m) m.Contains("не введён объём")), String.Join(" | ", Messages))
+            Assert.Equal("1800", f.txtbox_Price11.Text)
+            f.txtbox_Sqrl.Text = ""
+            f.ValidateChildren() ' уход из поля площади
+            Assert.Equal("0", f.txtbox_Sqrl.Text)
+            Assert.Equal({"1800", "2100", "2100"}, {f.txtbox_Price11.Text, f.txtbox_Price12.Text, f.txtbox_Price13.Text})
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Лот_Группа_ГоловаСуммируетТолькоПодвиды()
         ЛотВАукционе("За лот", {"14000000 3", "14010000 2 100 1000", "14020000 1 50 500"})
         Assert.Equal("150.0|1500.0", Sql("SELECT УстЕжОбъём, Цена_нач_ставка_лот FROM ВидыИспользования WHERE КодВидИсп='14000000';"))
