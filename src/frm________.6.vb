@@ -181,7 +181,7 @@ Partial Public Class frmВводЛлот
                             Dim value As Decimal = IIf(dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value Is DBNull.Value, 0, dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
                             ' A per-unit price is multiplied by the volume, a per-lot price
                             ' divided by it; a blank edited cell counts as 0.
-                            dtGrid.Rows(e.RowIndex).Cells(cName).Value = Math.Round(IIf(dtGrid.Columns(e.ColumnIndex).Name.Contains("ед"), value * area, value / area), 2)
+                            dtGrid.Rows(e.RowIndex).Cells(cName).Value = Math.Round(If(dtGrid.Columns(e.ColumnIndex).Name.Contains("ед"), value * area, value / area), 2)
 
 
                             Dim edName As String = cName.Replace("лот", "ед")
