@@ -118,7 +118,7 @@ Partial Public Class frmВводЛлот
                     Dim wrds As List(Of String) = (From r_ As DataRow In ds.Tables("ВидыИспользования")
                                                   Where (r_.Field(Of Decimal?)("УстЕжОбъём").HasValue Or r_.Field(Of Decimal?)("Цена_нач_ставка_ед").HasValue Or r_.Field(Of Decimal?)("Цена_начальная_ед").HasValue Or
                                                          r_.Field(Of Decimal?)("Цена_аукциона_ед").HasValue Or r_.Field(Of Decimal?)("Цена_нач_ставка_лот").HasValue Or r_.Field(Of Decimal?)("Цена_начальная_лот").HasValue Or
-                                                         r_.Field(Of Decimal?)("Цена_начальная_лот").HasValue) And
+                                                         r_.Field(Of Decimal?)("Цена_аукциона_лот").HasValue) And
                                                          r_.Field(Of Decimal?)("Площадь_га").HasValue = 0 And
                                                          (r_.Field(Of String)("КодВидИсп") Like "01*" And r_.Field(Of String)("КодВидИсп") <> "01000000") = 0
                                                   Select r_.Field(Of String)("КодСтроки")).ToList
@@ -126,7 +126,7 @@ Partial Public Class frmВводЛлот
                     wrds = (From r_ As DataRow In ds.Tables("ВидыИспользования")
                             Where (r_.Field(Of Decimal?)("Площадь_га").HasValue Or r_.Field(Of Decimal?)("Цена_нач_ставка_ед").HasValue Or r_.Field(Of Decimal?)("Цена_начальная_ед").HasValue Or
                              r_.Field(Of Decimal?)("Цена_аукциона_ед").HasValue Or r_.Field(Of Decimal?)("Цена_нач_ставка_лот").HasValue Or r_.Field(Of Decimal?)("Цена_начальная_лот").HasValue Or
-                             r_.Field(Of Decimal?)("Цена_начальная_лот").HasValue) And
+                             r_.Field(Of Decimal?)("Цена_аукциона_лот").HasValue) And
                              r_.Field(Of Decimal?)("УстЕжОбъём").HasValue = 0
                             Select r_.Field(Of String)("КодСтроки")).ToList
                     If wrds.Count > 0 Then Throw New MyException($"По одному из заполненных видов использования (в строке {wrds(0)}) не введён объём")
