@@ -43,10 +43,10 @@ Partial Public Class frmВводЛлот
                             Select(Function(row_) Mid(row_.Field(Of String)("КодВидИсп"), 1, 2)).
                             Distinct().ToList()
 
-                ' Two-character code prefixes become an OR chain, e.g. {"01","02"} gives
-                ' "КодВидИсп LIKE '01*' OR КодВидИсп LIKE '02*'"; with no matching rows it becomes
+                ' Two-character code prefixes become an OR chain in parentheses, e.g. {"01","02"} gives
+                ' "(КодВидИсп LIKE '01*' OR КодВидИсп LIKE '02*')"; with no matching rows it becomes
                 ' LIKE '*'.
-                strfilter += IIf(strfilter <> "", " AND", "") + "КодВидИсп LIKE '" + String.Join("*' OR КодВидИсп LIKE '", Lots) + "*'"
+                strfilter += IIf(strfilter <> "", " AND (", "(") + "КодВидИсп LIKE '" + String.Join("*' OR КодВидИсп LIKE '", Lots) + "*')"
             End If
 
             bsGrid.Filter = strfilter
