@@ -150,6 +150,7 @@ Partial Public Class frmОбъектЛУ
 
         Catch ex As Exception
           tran.Rollback()
+          MsgBox("Ошибка при обновлении данных: " & vbCrLf & ex.Message.ToString, MsgBoxStyle.Exclamation, "Ошибка")
           Return "Ошибка при обновлении данных: " & vbCrLf & ex.Message.ToString
         Finally
         End Try
@@ -157,6 +158,7 @@ Partial Public Class frmОбъектЛУ
       Return ""
 
     Catch ex As Exception
+      MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Ошибка")
       Return ex.Message.ToString
     End Try
   End Function

@@ -102,7 +102,7 @@ Public Class frmSqrLesn
         'And only one decimal
         Dim txtBox As String = sender.Text
         Dim flo As Decimal = 0
-        If (sender.Text <> "") Then
+        If (sender.Text <> "") AndAlso IsNumeric(sender.Text) Then
             flo = CDec(sender.Text) - Int(CDec(sender.Text))
         End If
         ' The check is on the fraction's text. For 12,3456 the fraction 0,3456 is 6 characters, so
@@ -224,8 +224,8 @@ Public Class frmSqrLesn
                     If r.HasRows Then
                         ' If several rows match, the last one read wins.
                         While (r.Read())
-                            SqrS1 = r(0)
-                            SqrS2 = r(1)
+                            Decimal.TryParse(r(0).ToString, SqrS1)
+                            Decimal.TryParse(r(1).ToString, SqrS2)
                         End While
                     End If
 
@@ -235,6 +235,7 @@ Public Class frmSqrLesn
                 Me.txtbox_Sqr_2.Text = SqrS2
 
             Catch ex As Exception
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Ошибка")
             Finally
                 cnB.Close()
             End Try

@@ -55,7 +55,8 @@ Public Class frmВводТаксации
 
 
             'Данные
-            n_Данные()
+            Dim strErr As String = n_Данные()
+            If strErr <> "new" AndAlso strErr <> "edit" Then Throw New Exception(strErr)
             ' Boxes are filled only when a stored row exists. Otherwise they start empty and the
             ' totals read 0.
             If mode_ = "edit" Then

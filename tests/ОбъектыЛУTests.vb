@@ -13,7 +13,7 @@ Public Class ОбъектыЛУTests
     End Sub
 
     Private Function Открыта(Of T As Form)() As T
-        Return Application.OpenForms.OfType(Of T).Single()
+        Return Application.OpenForms.OfType(Of T).Single(Function(f) Not f.IsDisposed) ' Mono оставляет в списке форму, закрытую при загрузке
     End Function
 
     Private Function Строки(ByVal frm As frmTaxation) As String
@@ -113,6 +113,54 @@ Public Class ОбъектыЛУTests
             obj.Close()
         Finally
             Закрыть()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ОшибкаБазы_ПриОткрытииПлощадейИСохраненииОбъекта_Сообщение()
+        Dim frm = Список()
+        Try
+            Объект(frm, "Kv 12", 2015)
+            Sql("ALTER TABLE Данные_18ГЛР_3_ПлощадьЛУ RENAME TO Т3;")
+            frm.btn_Площадь.PerformClick()
+            Assert.Contains(Messages, Function(m) m.Contains("Ошибка при обновлении данных") AndAlso m.Contains("Данные_18ГЛР_3_ПлощадьЛУ"))
+            Assert.True(Application.OpenForms.OfType(Of frmВводТаксации).All(Function(x) x.IsDisposed))
+            Assert.True(frm.Visible)
+            Messages.Clear()
+            Sql("ALTER TABLE Данные_18ГЛР_2_ОбъектыЛУ RENAME TO Т2;")
+            Объект(frm, "Kv 7", 2018)
+            Assert.Contains(Messages, Function(m) m.Contains("Ошибка при обновлении данных") AndAlso m.Contains("Данные_18ГЛР_2_ОбъектыЛУ"))
+            Dim obj = Открыта(Of frmОбъектЛУ)()
+            Assert.True(obj.Visible)
+            obj.Close()
+        Finally
+            Закрыть()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ПлощадиЛесничества_ПустаяПлощадьВБазе_ЗапятаяПервой()
+        Init()
+        Settings("50", "00")
+        Sql("INSERT INTO Данные_18ГЛР_1_ПлощадьЛесн VALUES('50','01',100,20), ('50','02',NULL,5);")
+        Главная().btn_ПлощадьЛесн.PerformClick()
+        Try
+            frmSqr_.cmb_Лесничество.SelectedValue = "01"
+            frmSqr_.cmb_Лесничество.SelectedValue = "02"
+            Assert.Equal({"0", "5"}, {frmSqr_.txtbox_Sqr_1.Text, frmSqr_.txtbox_Sqr_2.Text})
+            Sql("ALTER TABLE Данные_18ГЛР_1_ПлощадьЛесн RENAME TO Т1;")
+            frmSqr_.cmb_Лесничество.SelectedValue = "01"
+            Assert.Contains(Messages, Function(m) m.Contains("Данные_18ГЛР_1_ПлощадьЛесн"))
+            Sql("ALTER TABLE Т1 RENAME TO Данные_18ГЛР_1_ПлощадьЛесн;")
+            frmSqr_.cmb_Лесничество.SelectedValue = "02"
+            ' запятая первой, затем цифра: нажатие клавиши в поле площади
+            frmSqr_.txtbox_Sqr_1.Text = ","
+            GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frmSqr_.txtbox_Sqr_1, {New KeyPressEventArgs("5"c)})
+            frmSqr_.txtbox_Sqr_1.Text = "0"
+            frmSqr_.btn_Save.PerformClick()
+            Assert.Equal("50|01|100.0|20.0" & vbLf & "50|02|0.0|5.0", Sql("SELECT * FROM Данные_18ГЛР_1_ПлощадьЛесн ORDER BY 2;"))
+        Finally
+            ЗакрытьГлавную()
         End Try
     End Sub
 
