@@ -101,6 +101,7 @@ Partial Public Class frmВводЛлот
                 cmbox_Org.Items.Clear()
                 cmbox_Org.Items.AddRange(mas)
             Catch ex As Exception
+                MsgBox(ex.Message, vbExclamation, "Ошибки")
             Finally
                 cn.Close()
             End Try
