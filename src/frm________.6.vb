@@ -108,7 +108,7 @@ Partial Public Class frmВводЛлот
                                 Decimal.TryParse(dtGrid.Rows(e.RowIndex).Cells(v & postFix).Value, value1)
                                 Dim value2 = 0D
                                 Decimal.TryParse(dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value, value2)
-                                dtGrid.Rows(e.RowIndex).Cells(v & cPF).Value = Math.Round(value1 / value2, 2)
+                                If value2 <> 0 Then dtGrid.Rows(e.RowIndex).Cells(v & cPF).Value = Math.Round(value1 / value2, 2)
 
                             End If
                             ' Only top-level rows, whose code ends in "000000", feed the summary
@@ -181,7 +181,7 @@ Partial Public Class frmВводЛлот
                             Dim value As Decimal = IIf(dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value Is DBNull.Value, 0, dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
                             ' A per-unit price is multiplied by the volume, a per-lot price
                             ' divided by it; a blank edited cell counts as 0.
-                            dtGrid.Rows(e.RowIndex).Cells(cName).Value = Math.Round(IIf(dtGrid.Columns(e.ColumnIndex).Name.Contains("ед"), value * area, value / area), 2)
+                            dtGrid.Rows(e.RowIndex).Cells(cName).Value = Math.Round(If(dtGrid.Columns(e.ColumnIndex).Name.Contains("ед"), value * area, value / area), 2)
 
 
                             Dim edName As String = cName.Replace("лот", "ед")
