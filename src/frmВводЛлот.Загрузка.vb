@@ -133,8 +133,8 @@ Partial Public Class frmВводЛлот
 
     Private Sub cmbox_Org_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmbox_Org.Validating
         If sender.Text.ToString <> "" Then
-            Dim fls = (From it In cmbox_Org.Items).Distinct.ToList
-            If Not fls.Contains(sender.Text.ToString) Then
+            Dim listOrg = (From it In cmbox_Org.Items).Distinct.ToList
+            If Not listOrg.Contains(sender.Text.ToString) Then
                 cmbox_Org.Items.Add(sender.Text.ToString)
             End If
         End If

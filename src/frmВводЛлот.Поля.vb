@@ -41,14 +41,14 @@ Partial Public Class frmВводЛлот
 #Region "Проверки ввода "
 
     '-- Проверки ввода в поле Цены
-    Private Sub txtbox_Price1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtbox_Price01.KeyPress, txtbox_Price02.KeyPress, txtbox_Price03.KeyPress
+    Private Sub txtbox_Price01_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtbox_Price01.KeyPress, txtbox_Price02.KeyPress, txtbox_Price03.KeyPress
         If (Asc(e.KeyChar) <> 44 AndAlso Asc(e.KeyChar) <> 13 AndAlso Asc(e.KeyChar) <> 8 AndAlso Not IsNumeric(e.KeyChar)) Then
             e.Handled = True
         End If
 
     End Sub
 
-    Private Sub Price2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtbox_Sqrl.KeyPress
+    Private Sub txtbox_Sqrl_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtbox_Sqrl.KeyPress
         If (Asc(e.KeyChar) <> 44 AndAlso Asc(e.KeyChar) <> 13 AndAlso Asc(e.KeyChar) <> 8 AndAlso Not IsNumeric(e.KeyChar)) Then
             e.Handled = True
         End If
@@ -134,11 +134,11 @@ Partial Public Class frmВводЛлот
 
 #Region "Обновление списка лесничества(отображение)"
     Public Sub m_ОбновлениеСписковСубЛесн( _
-                                           ByRef cmbox_Лесничество As ComboBox
+                                           ByRef cmb As ComboBox
                                          )
         Try
             Dim dv As DataView = ds.Tables("Словарь_Лесничеств_БезВсе").DefaultView
-            With cmbox_Лесничество
+            With cmb
                 Dim strFilter As String = "КодСубъектаРФ='" & codeSub & "'"
 
                 'Выбираем вычисленное лесничество из Таблицы Аукционы(состоим точно в текущем аукционе)

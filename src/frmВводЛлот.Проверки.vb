@@ -13,13 +13,13 @@ Partial Public Class frmВводЛлот
 
             ' "За единицу" selects the "_лот" columns and any other item the "_ед" ones; a column
             ' name missing from the grid throws and is reported by the message box below.
-            Dim eд As String = IIf(cmbox_Ed.SelectedItem.ToString = "За единицу", "лот", "ед") 'лотах или гектарах
+            Dim strEd As String = IIf(cmbox_Ed.SelectedItem.ToString = "За единицу", "лот", "ед") 'лотах или гектарах
 
             For i = 0 To dtGrid.Rows.Count - 1
                 ' This loop variable hides the module-level connection cn.
-                For Each cn As String In {"Цена_нач_ставка_" & eд, _
-                                "Цена_начальная_" & eд, "Цена_аукциона_" & eд}
-                    dtGrid.Rows(i).Cells(cn).Value = 0.0
+                For Each colName As String In {"Цена_нач_ставка_" & strEd, _
+                                "Цена_начальная_" & strEd, "Цена_аукциона_" & strEd}
+                    dtGrid.Rows(i).Cells(colName).Value = 0.0
                 Next
             Next
         Catch ex As Exception
@@ -42,15 +42,15 @@ Partial Public Class frmВводЛлот
         ' Columns 0–7 are not checked; empty cells and the new row pass without parsing.
         If e.ColumnIndex > 7 Then      ' с 8-го столбца и дальше идут числовые значения
             dtGrid.Rows(e.RowIndex).ErrorText = ""
-            Dim newInteger As Decimal = 0
+            Dim newValue As Decimal = 0
             If e.FormattedValue.ToString() = "" Then
                 Return
             ElseIf dtGrid.Rows(e.RowIndex).IsNewRow Then
                 Exit Sub
             End If
 
-            If Not Decimal.TryParse(e.FormattedValue.ToString(), newInteger) _
-                Or newInteger < 0 Then
+            If Not Decimal.TryParse(e.FormattedValue.ToString(), newValue) _
+                Or newValue < 0 Then
                 ' Cancelling keeps the user in the cell until the value parses; CellEndEdit clears
                 ' the row error text again.
                 e.Cancel = True

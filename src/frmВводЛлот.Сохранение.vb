@@ -111,10 +111,9 @@ Partial Public Class frmВводЛлот
 
 
                     cmd.ExecuteNonQuery()
-                    Dim cd As String = IIf(cmbox_Ed.SelectedItem.ToString = "За единицу измерения", "ед", "лот")
+                    Dim strEd As String = IIf(cmbox_Ed.SelectedItem.ToString = "За единицу измерения", "ед", "лот")
 
-                    Dim lst As KeyValuePair(Of String, String),
-                    lst_s As String
+                    Dim kvp As KeyValuePair(Of String, String)
                     Dim wrds As List(Of String) = (From r_ As DataRow In ds.Tables("ВидыИспользования")
                                                   Where (r_.Field(Of Decimal?)("УстЕжОбъём").HasValue Or r_.Field(Of Decimal?)("Цена_нач_ставка_ед").HasValue Or r_.Field(Of Decimal?)("Цена_начальная_ед").HasValue Or
                                                          r_.Field(Of Decimal?)("Цена_аукциона_ед").HasValue Or r_.Field(Of Decimal?)("Цена_нач_ставка_лот").HasValue Or r_.Field(Of Decimal?)("Цена_начальная_лот").HasValue Or
@@ -131,15 +130,14 @@ Partial Public Class frmВводЛлот
                             Select r_.Field(Of String)("КодСтроки")).ToList
                     If wrds.Count > 0 Then Throw New MyException($"По одному из заполненных видов использования (в строке {wrds(0)}) не введён объём")
 
-                    For Each lst In New Dictionary(Of String, String) From {{"Цена_нач_ставка_" & cd, "начальная цена предмета аукциона, исчисленная по ставкам платы"},
-                        {"Цена_начальная_" & cd, "начальная цена предмета аукциона"},
-                        {"Цена_аукциона_" & cd, "цена по итогам аукциона"}}
-                        lst_s = lst.Key
-                        If cdlotOs = "01" And lst.Value = "цена по итогам аукциона" Then Continue For
+                    For Each kvp In New Dictionary(Of String, String) From {{"Цена_нач_ставка_" & strEd, "начальная цена предмета аукциона, исчисленная по ставкам платы"},
+                        {"Цена_начальная_" & strEd, "начальная цена предмета аукциона"},
+                        {"Цена_аукциона_" & strEd, "цена по итогам аукциона"}}
+                        If cdlotOs = "01" And kvp.Value = "цена по итогам аукциона" Then Continue For
                         wrds = (From r_ As DataRow In ds.Tables("ВидыИспользования")
-                                Where r_.Field(Of String)("КодВидИсп").ToString <> "01000000" And r_.Field(Of String)("КодВидИсп") Like "01*" And r_.Field(Of Decimal?)(lst_s).HasValue = 0
+                                Where r_.Field(Of String)("КодВидИсп").ToString <> "01000000" And r_.Field(Of String)("КодВидИсп") Like "01*" And r_.Field(Of Decimal?)(kvp.Key).HasValue = 0
                                 Select r_.Field(Of String)("КодСтроки")).ToList
-                        If wrds.Count > 0 Then Throw New MyException(String.Format("По одному из заполненных видов использования (в строке {1}) не введена {0}", lst.Value, wrds(0)))
+                        If wrds.Count > 0 Then Throw New MyException(String.Format("По одному из заполненных видов использования (в строке {1}) не введена {0}", kvp.Value, wrds(0)))
                     Next
 
                     wrds = (From r_ As DataRow In ds.Tables("ВидыИспользования")
@@ -198,7 +196,7 @@ Partial Public Class frmВводЛлот
 
                     Dim sts As List(Of String)
                     Dim resTr As String
-                    If cd = "ед" Then sts = New List(Of String) From {"_ед", "_лот"} Else sts = New List(Of String) From {"_лот", "_ед"}
+                    If strEd = "ед" Then sts = New List(Of String) From {"_ед", "_лот"} Else sts = New List(Of String) From {"_лот", "_ед"}
                     For Each resTrs As String In sts
                         resTr = resTrs
 
@@ -207,7 +205,7 @@ Partial Public Class frmВводЛлот
                                       r_.Field(Of Decimal?)("Цена_аукциона" & resTr) < r_.Field(Of Decimal?)("Цена_начальная" & resTr)
                                 Select r_.Field(Of String)("КодСтроки")).ToList
                         If wrds.Count > 0 Then
-                            Throw New MyException($"Цена по итогам аукциона меньше начальной цены предмета аукциона (в строке {wrds(0)}, {IIf(cd = "ед", "ЗА ЕДИНИЦУ", "ПО ЛОТУ")})")
+                            Throw New MyException($"Цена по итогам аукциона меньше начальной цены предмета аукциона (в строке {wrds(0)}, {IIf(strEd = "ед", "ЗА ЕДИНИЦУ", "ПО ЛОТУ")})")
                         End If
 
                         wrds = (From r_ As DataRow In ds.Tables("ВидыИспользования")
@@ -215,7 +213,7 @@ Partial Public Class frmВводЛлот
                                       r_.Field(Of Decimal?)("Цена_начальная" & resTr) < r_.Field(Of Decimal?)("Цена_нач_ставка" & resTr)
                                 Select r_.Field(Of String)("КодСтроки")).ToList
                         If wrds.Count > 0 Then
-                            Throw New MyException($"Начальная цена предмета аукциона меньше начальной цены предмета аукциона, исчисленной по ставкам платы (в строке {wrds(0)}, {IIf(cd = "ед", "ЗА ЕДИНИЦУ", "ПО ЛОТУ")})")
+                            Throw New MyException($"Начальная цена предмета аукциона меньше начальной цены предмета аукциона, исчисленной по ставкам платы (в строке {wrds(0)}, {IIf(strEd = "ед", "ЗА ЕДИНИЦУ", "ПО ЛОТУ")})")
                         End If
 
                         rows = ds.Tables("ВидыИспользования").Select(rowFilter)

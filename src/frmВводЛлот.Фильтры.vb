@@ -23,30 +23,30 @@ Partial Public Class frmВводЛлот
             If checkbox_Empty.CheckState = CheckState.Checked Then
                 ' A null figure compared with 0 gives Nothing, which Where treats as false, so a
                 ' row counts only if some figure is non-null and non-zero.
-                Dim Lots = (From ЛОТЫ_планы As DataRow In ds.Tables("ВидыИспользования") _
+                Dim listPrefixes = (From r_ As DataRow In ds.Tables("ВидыИспользования") _
                                 Where _
-                                        ЛОТЫ_планы.Field(Of Nullable(Of Decimal))("Площадь_га") <> 0 _
+                                        r_.Field(Of Nullable(Of Decimal))("Площадь_га") <> 0 _
                                          Or _
-                                        ЛОТЫ_планы.Field(Of Nullable(Of Decimal))("УстЕжОбъём") <> 0 _
+                                        r_.Field(Of Nullable(Of Decimal))("УстЕжОбъём") <> 0 _
                                          Or _
-                                        ЛОТЫ_планы.Field(Of Nullable(Of Decimal))("Цена_нач_ставка_ед") <> 0 _
+                                        r_.Field(Of Nullable(Of Decimal))("Цена_нач_ставка_ед") <> 0 _
                                          Or _
-                                        ЛОТЫ_планы.Field(Of Nullable(Of Decimal))("Цена_начальная_ед") <> 0 _
+                                        r_.Field(Of Nullable(Of Decimal))("Цена_начальная_ед") <> 0 _
                                          Or _
-                                        ЛОТЫ_планы.Field(Of Nullable(Of Decimal))("Цена_аукциона_ед") <> 0 _
+                                        r_.Field(Of Nullable(Of Decimal))("Цена_аукциона_ед") <> 0 _
                                          Or _
-                                        ЛОТЫ_планы.Field(Of Nullable(Of Decimal))("Цена_нач_ставка_лот") <> 0 _
+                                        r_.Field(Of Nullable(Of Decimal))("Цена_нач_ставка_лот") <> 0 _
                                          Or _
-                                        ЛОТЫ_планы.Field(Of Nullable(Of Decimal))("Цена_начальная_лот") <> 0 _
+                                        r_.Field(Of Nullable(Of Decimal))("Цена_начальная_лот") <> 0 _
                                          Or _
-                                        ЛОТЫ_планы.Field(Of Nullable(Of Decimal))("Цена_аукциона_лот") <> 0).
+                                        r_.Field(Of Nullable(Of Decimal))("Цена_аукциона_лот") <> 0).
                             Select(Function(row_) Mid(row_.Field(Of String)("КодВидИсп"), 1, 2)).
                             Distinct().ToList()
 
                 ' Two-character code prefixes become an OR chain in parentheses, e.g. {"01","02"} gives
                 ' "(КодВидИсп LIKE '01*' OR КодВидИсп LIKE '02*')"; with no matching rows it becomes
                 ' LIKE '*'.
-                strfilter += IIf(strfilter <> "", " AND (", "(") + "КодВидИсп LIKE '" + String.Join("*' OR КодВидИсп LIKE '", Lots) + "*')"
+                strfilter += IIf(strfilter <> "", " AND (", "(") + "КодВидИсп LIKE '" + String.Join("*' OR КодВидИсп LIKE '", listPrefixes) + "*')"
             End If
 
             bsGrid.Filter = strfilter
@@ -81,8 +81,8 @@ Partial Public Class frmВводЛлот
                                         "Цена_нач_ставка_лот", "Цена_начальная_лот", "Цена_аукциона_лот"}
         ' The grid reuses one editing TextBox for every cell, so the handler is removed first;
         ' otherwise it would pile up and keep filtering keys in non-numeric columns.
-        Dim tbPrev = TryCast(e.Control, TextBox)
-        If tbPrev IsNot Nothing Then RemoveHandler tbPrev.KeyPress, AddressOf TextBox_keyPress
+        Dim tbEdit = TryCast(e.Control, TextBox)
+        If tbEdit IsNot Nothing Then RemoveHandler tbEdit.KeyPress, AddressOf TextBox_keyPress
         If dtGrid.CurrentCell.ColumnIndex <> -1 Then
             'Только в определенных ячейках
             If listCols.Contains(dtGrid.Columns(dtGrid.CurrentCell.ColumnIndex).Name) Then

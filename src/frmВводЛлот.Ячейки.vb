@@ -173,15 +173,15 @@ Partial Public Class frmВводЛлот
                     ' The counterpart is recomputed only when the edited column carries the suffix
                     ' of the current entry mode, and only if a volume is present.
                     If NameGridColumn.Contains(postFix) Then
-                        Dim area = 0D
+                        Dim volume = 0D
 
                         If dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value IsNot DBNull.Value Then
-                            area = dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value
+                            volume = dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value
 
                             Dim value As Decimal = IIf(dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value Is DBNull.Value, 0, dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
                             ' A per-unit price is multiplied by the volume, a per-lot price
                             ' divided by it; a blank edited cell counts as 0.
-                            dtGrid.Rows(e.RowIndex).Cells(cName).Value = Math.Round(If(dtGrid.Columns(e.ColumnIndex).Name.Contains("ед"), value * area, value / area), 2)
+                            dtGrid.Rows(e.RowIndex).Cells(cName).Value = Math.Round(If(dtGrid.Columns(e.ColumnIndex).Name.Contains("ед"), value * volume, value / volume), 2)
 
 
                             Dim edName As String = cName.Replace("лот", "ед")
