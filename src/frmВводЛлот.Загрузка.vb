@@ -38,7 +38,7 @@ Partial Public Class frmВводЛлот
                                              dateConvert(aukDate), aukNum, lotNum)
                 cdlotOs = ВзятьОсобенности(strQueryView, "КодОсобенностей")
 
-                'поле НДС Z
+                'количество заявителей
                 txtbox_Z.Text = Val(ВзятьОсобенности(strQueryView, "КолЗаявителей"))
 
                 Chbx_replay.Checked = ВзятьОсобенности(strQueryView, "Повторно")
@@ -46,9 +46,9 @@ Partial Public Class frmВводЛлот
                 cmbox_Org.SelectedIndex = cmbox_Org.FindString(lotOrg)
                 txtbox_Sqrl.Text = Sqrl_
 
-                txtbox_Price01.Text = Price01_          'начальная цена
-                txtbox_Price02.Text = Price02_         'величина задатка
-                txtbox_Price03.Text = Price03_         'шаг аукциона
+                txtbox_Price01.Text = Price01_          'цена по ставкам платы, за единицу
+                txtbox_Price02.Text = Price02_         'начальная цена, за единицу
+                txtbox_Price03.Text = Price03_         'цена по итогам аукциона, за единицу
 
                 txtbox_Price11.Text = Price11_
                 txtbox_Price12.Text = Price12_

@@ -11,12 +11,9 @@ Partial Public Class frmВводЛлот
         Try
             If IsNothing(cmbox_Ed.SelectedItem) Then Exit Sub
 
-            ' "За единицу" selects the "_лот" columns and any other item the "_ед" ones; a column
-            ' name missing from the grid throws and is reported by the message box below.
             Dim strEd As String = IIf(cmbox_Ed.SelectedItem.ToString = "За единицу", "лот", "ед") 'лотах или гектарах
 
             For i = 0 To dtGrid.Rows.Count - 1
-                ' This loop variable hides the module-level connection cn.
                 For Each colName As String In {"Цена_нач_ставка_" & strEd, _
                                 "Цена_начальная_" & strEd, "Цена_аукциона_" & strEd}
                     dtGrid.Rows(i).Cells(colName).Value = 0.0
@@ -29,8 +26,6 @@ Partial Public Class frmВводЛлот
     Private Sub txtbox_NumLot_Leave(sender As Object, e As EventArgs) Handles txtbox_NumLot.Leave  'номер лота
         If Trim(sender.Text) <> String.Empty Then
             If Trim(sender.Text) <> String.Empty Then
-                ' Val reads only the leading number, so "12abc" counts as 12; focus goes back to
-                ' the box while the value exceeds 32766.
                 If Val(sender.Text) > 32766 Then
                     MsgBox("Номер лота не должен превышать 32766", MsgBoxStyle.Exclamation, "Ошибка ввода")
                     sender.Focus()
@@ -39,7 +34,6 @@ Partial Public Class frmВводЛлот
         End If
     End Sub
     Private Sub dtGrid_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles dtGrid.CellValidating
-        ' Columns 0–7 are not checked; empty cells and the new row pass without parsing.
         If e.ColumnIndex > 7 Then      ' с 8-го столбца и дальше идут числовые значения
             dtGrid.Rows(e.RowIndex).ErrorText = ""
             Dim newValue As Decimal = 0
@@ -51,8 +45,6 @@ Partial Public Class frmВводЛлот
 
             If Not Decimal.TryParse(e.FormattedValue.ToString(), newValue) _
                 Or newValue < 0 Then
-                ' Cancelling keeps the user in the cell until the value parses; CellEndEdit clears
-                ' the row error text again.
                 e.Cancel = True
                 dtGrid.Rows(e.RowIndex).ErrorText = "Значение должно быть неотрицательным числом"
                 MsgBox("Значение должно быть неотрицательным числом", MsgBoxStyle.Exclamation, "Ошибка ввода")
@@ -62,7 +54,6 @@ Partial Public Class frmВводЛлот
     End Sub
 
     Private Sub dtGrid_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles dtGrid.CellEndEdit
-        ' вкладка ОбработатьЛот
         dtGrid.Rows(e.RowIndex).ErrorText = String.Empty
     End Sub
     Private Sub dtGrid_RowPostPaint(ByVal sender As Object, _
@@ -75,8 +66,6 @@ Partial Public Class frmВводЛлот
 
             For Each row As DataGridViewRow In dtGrid.Rows
                 For i As Integer = 0 To dtGrid.Columns.Count - 1
-                    ' Silver cells and the first 8 columns show a slate-gray selection; other
-                    ' cells stay white when selected.
                     If row.Cells(i).Style.BackColor = Color.Silver Or i < 8 Then
                         row.Cells(i).Style.SelectionBackColor = Color.SlateGray
                     Else
@@ -90,7 +79,7 @@ Partial Public Class frmВводЛлот
     Private Sub frmВводЛлот_FormClosed(ByVal sender As Object, _
     ByVal e As System.Windows.Forms.FormClosedEventArgs) _
     Handles Me.FormClosed
-        ' parent_ must be assigned before the form closes, otherwise this call fails.
+        ' возврат к списку лотов
         parent_.Show()
     End Sub
 

@@ -15,14 +15,11 @@ Partial Public Class frmВводЛлот
             'ВидПользования
             If cmbox_ВидПользования.ComboBox.Items.Count > 0 _
                     AndAlso cmbox_ВидПользования.ComboBox.SelectedItem(0).ToString <> "00" Then
-                ' Prefix match, so the chosen kind also keeps all codes that start with it.
                 strfilter = "КодВидИсп Like ('" + cmbox_ВидПользования.ComboBox.SelectedItem(0).ToString + "*') "
             End If
 
             'Пустые ячейки
             If checkbox_Empty.CheckState = CheckState.Checked Then
-                ' A null figure compared with 0 gives Nothing, which Where treats as false, so a
-                ' row counts only if some figure is non-null and non-zero.
                 Dim listPrefixes = (From r_ As DataRow In ds.Tables("ВидыИспользования") _
                                 Where _
                                         r_.Field(Of Nullable(Of Decimal))("Площадь_га") <> 0 _
@@ -43,9 +40,7 @@ Partial Public Class frmВводЛлот
                             Select(Function(row_) Mid(row_.Field(Of String)("КодВидИсп"), 1, 2)).
                             Distinct().ToList()
 
-                ' Two-character code prefixes become an OR chain in parentheses, e.g. {"01","02"} gives
-                ' "(КодВидИсп LIKE '01*' OR КодВидИсп LIKE '02*')"; with no matching rows it becomes
-                ' LIKE '*'.
+                ' условие по префиксам кодов: (КодВидИсп LIKE '01*' OR КодВидИсп LIKE '02*' ...)
                 strfilter += IIf(strfilter <> "", " AND (", "(") + "КодВидИсп LIKE '" + String.Join("*' OR КодВидИсп LIKE '", listPrefixes) + "*')"
             End If
 
@@ -57,18 +52,17 @@ Partial Public Class frmВводЛлот
     End Sub
 
     Private Sub cmbox_ВидПользования_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cmbox_ВидПользования.SelectedIndexChanged
-        ' Choosing a specific kind clears the filled-figures check box; "00" adds no kind filter.
         If cmbox_ВидПользования.SelectedItem(0) <> "00" Then checkbox_Empty.Checked = False
         m_Фильтры()
     End Sub
 #End Region
 
-#Region "Двойной щелчок по ячейке - для кода поставновления и организатора торгов "
+#Region "Настройка столбцов грида после привязки"
 
     Private Sub dtGrid_DataBindingComplete(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewBindingCompleteEventArgs) Handles dtGrid.DataBindingComplete
         Cursor.Current = Cursors.WaitCursor
         For Each column As DataGridViewColumn In dtGrid.Columns
-            ' Header clicks no longer sort by themselves; only code can sort the columns.
+            ' сортировка щелчком по заголовку отключена
             column.SortMode = DataGridViewColumnSortMode.Programmatic
         Next
     End Sub
@@ -79,8 +73,7 @@ Partial Public Class frmВводЛлот
     Private Sub dtGrid_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dtGrid.EditingControlShowing
         Dim listCols As String() = {"УстЕжОбъём", "Площадь_га", "Цена_нач_ставка_ед", "Цена_начальная_ед", "Цена_аукциона_ед",
                                         "Цена_нач_ставка_лот", "Цена_начальная_лот", "Цена_аукциона_лот"}
-        ' The grid reuses one editing TextBox for every cell, so the handler is removed first;
-        ' otherwise it would pile up and keep filtering keys in non-numeric columns.
+        ' редактор ячеек общий: обработчик снимается, чтобы не накапливался
         Dim tbEdit = TryCast(e.Control, TextBox)
         If tbEdit IsNot Nothing Then RemoveHandler tbEdit.KeyPress, AddressOf TextBox_keyPress
         If dtGrid.CurrentCell.ColumnIndex <> -1 Then
@@ -96,8 +89,6 @@ Partial Public Class frmВводЛлот
 
     'Разрешено вводить в ячейку только числа или запятую
     Private Sub TextBox_keyPress(sender As Object, e As KeyPressEventArgs)
-        ' Allows the comma (44), Enter (13), Backspace (8) and digits; every other key is
-        ' swallowed.
         If Not (Asc(e.KeyChar) = 44 OrElse Asc(e.KeyChar) = 13 OrElse Asc(e.KeyChar) = 8 OrElse IsNumeric(e.KeyChar)) Then
             e.Handled = True
         End If

@@ -6,23 +6,19 @@ Partial Public Class frmВводЛлот
 
 
     Private Sub dtGrid_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dtGrid.CellValueChanged
-        ' Header-row changes carry a negative row index and are ignored.
         If e.RowIndex < 0 Then Return
 
         Try
-            ' While modeLoading is set, edits are ignored, so filling the grid does not start
-            ' recalculation.
+            ' при заполнении формы пересчёт не выполняется
             If modeLoading = True Then Exit Sub
 
-            ' postFix is the suffix of the columns being entered in the current mode; cPF is the
-            ' other suffix, the one derived from it.
+            ' postFix - суффикс вводимых столбцов цен, cPF - суффикс вычисляемых
             Dim postFix As String = IIf(cmbox_Ed.SelectedItem = "За единицу измерения", "ед", "лот")
 
             Dim cPF As String = IIf(cmbox_Ed.SelectedItem = "За единицу измерения", "лот", "ед")
             Dim NameGridColumn = dtGrid.Columns(e.ColumnIndex).Name
             Dim КодВидИсп As String = dtGrid.Rows(e.RowIndex).Cells("КодВидИсп").Value.ToString
-            ' Only volume, area and the six price columns are recalculated; other columns pass
-            ' through unchanged.
+            ' пересчитываются только объём, площадь и цены
             If New String() {"УстЕжОбъём", "Площадь_га",
                             "Цена_нач_ставка_ед", "Цена_начальная_ед", "Цена_аукциона_ед",
                             "Цена_нач_ставка_лот", "Цена_начальная_лот", "Цена_аукциона_лот"}.Contains(dtGrid.Columns(e.ColumnIndex).Name) Then
@@ -30,9 +26,7 @@ Partial Public Class frmВводЛлот
                 If NameGridColumn.Contains("Площадь_га") Then
                     ' synch ЕдИзм га
                     m_setValue(e.RowIndex, e.ColumnIndex)
-                    ' For rows measured in "га" the area is also the annual volume; writing it
-                    ' raises this event again for УстЕжОбъём, which then recomputes group totals
-                    ' and prices.
+                    ' для единицы «га» объём равен площади
                     If dtGrid.Rows(e.RowIndex).Cells("ЕдИзм").Value.ToString = ("га") Then
                         dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value = dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value
                     End If
@@ -47,8 +41,7 @@ Partial Public Class frmВводЛлот
 
                         For Each colName In {"Цена_нач_ставка_ед", "Цена_начальная_ед", "Цена_аукциона_ед",
                                              "Цена_нач_ставка_лот", "Цена_начальная_лот", "Цена_аукциона_лот"}
-                            ' With the volume cleared, only prices of the suffix not being entered
-                            ' are blanked; the typed prices stay.
+                            ' при пустом объёме очищаются вычисляемые цены
                             If Not colName.Contains(postFix) _
                             AndAlso dtGrid.Rows(e.RowIndex).Cells(colName).Value.ToString <> "" Then
 
@@ -56,14 +49,10 @@ Partial Public Class frmВводЛлот
                             End If
                         Next ' цена обнуляется
                     Else
-                        ' Takes the first table row with this code; with no match, indexing the
-                        ' empty result throws and the outer handler shows the message.
                         Dim ind As Integer = ds.Tables("ВидыИспользования").Rows.IndexOf(ds.Tables("ВидыИспользования").Select(String.Format("КодВидИсп='{0}'", dtGrid.Rows(e.RowIndex).Cells("КодВидИсп").Value.ToString))(0))
                         Dim value = 0D
                         Decimal.TryParse(dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value.ToString, value)
-                        ' Units set the precision: "кг" keeps 2 places, "пчелосемья" and "шт"
-                        ' become whole numbers, any other unit keeps the 4 places applied by
-                        ' m_setValue.
+                        ' округление по единице измерения: кг - 2 знака, пчелосемья и шт - целые
                         If dtGrid.Rows(e.RowIndex).Cells(7).Value.ToString = "кг" Then
                             ds.Tables("ВидыИспользования").Rows(ind).Item(dtGrid.Columns(e.ColumnIndex).Name) = Math.Round(value, 2)
                         ElseIf {"пчелосемья", "шт"}.Contains(dtGrid.Rows(e.RowIndex).Cells(7).Value.ToString) Then
@@ -75,9 +64,7 @@ Partial Public Class frmВводЛлот
                     sumStr = dtGrid.Rows(e.RowIndex).Cells("СуммаОбъем").Value.ToString
                     If sumStr <> "" Then
                         Dim sum = 0D
-                        ' Group total: every sub-kind row whose СуммаОбъем names the same group (first
-                        ' two characters) is summed, nulls skipped, and written to the first grid row
-                        ' with that prefix. Example: volumes 2.5 and 1.25 under prefix "14" give 3.75.
+                        ' итог группы: сумма объёмов подвидов пишется в строку группы
                         sum = (From row In ds.Tables("ВидыИспользования")
                                 Where row.Field(Of String)("СуммаОбъем") Like sumStr.Substring(0, 2) & "*"
                                 Select row.Field(Of Decimal?)("УстЕжОбъём")).ToList.Sum.Value
@@ -89,16 +76,14 @@ Partial Public Class frmВводЛлот
                     End If
 
 
-                    ' Without a volume there is nothing to convert prices with.
+                    ' без объёма цены не пересчитываются
                     If dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value.ToString = "" Then Exit Sub
 
 
 
                     Dim area = 0D
                     area = dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value
-                    ' Per-unit mode derives the lot price as unit price times volume (100 × 2.5 =
-                    ' 250); lot mode derives the unit price as lot price over volume (1000 / 4 =
-                    ' 250). Both are rounded to 2 places.
+                    ' цена за лот = цена за единицу × объём, и обратно
                     For Each v In {"Цена_нач_ставка_", "Цена_начальная_", "Цена_аукциона_"}
                         If dtGrid.Rows(e.RowIndex).Cells(v & postFix).Value IsNot DBNull.Value Then
                             If postFix = "ед" Then
@@ -111,9 +96,7 @@ Partial Public Class frmВводЛлот
                                 If value2 <> 0 Then dtGrid.Rows(e.RowIndex).Cells(v & cPF).Value = Math.Round(value1 / value2, 2)
 
                             End If
-                            ' Only top-level rows, whose code ends in "000000", feed the summary
-                            ' boxes: the sum over all such rows goes to Price1x in per-unit mode
-                            ' and to Price2x in lot mode.
+                            ' строки видов (код на 000000) суммируются в итоговые поля цен
                             If dtGrid.Rows(e.RowIndex).Cells("КодВидИсп").Value.ToString.Contains("000000") Then
 
                                 Dim val_sum = (From x In ds.Tables("ВидыИспользования")
@@ -167,11 +150,8 @@ Partial Public Class frmВводЛлот
                                         Select r.Index).First
 
                     End If
-                    ' Names the counterpart column by swapping the suffix, e.g.
-                    ' "Цена_начальная_лот" becomes "Цена_начальная_ед" and back.
+                    ' парный столбец: суффикс лот <-> ед
                     Dim cName As String = dtGrid.Columns(e.ColumnIndex).Name.ToString.Replace(IIf(dtGrid.Columns(e.ColumnIndex).Name.Contains("лот"), "лот", "ед"), IIf(dtGrid.Columns(e.ColumnIndex).Name.Contains("лот"), "ед", "лот"))
-                    ' The counterpart is recomputed only when the edited column carries the suffix
-                    ' of the current entry mode, and only if a volume is present.
                     If NameGridColumn.Contains(postFix) Then
                         Dim volume = 0D
 
@@ -179,8 +159,6 @@ Partial Public Class frmВводЛлот
                             volume = dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value
 
                             Dim value As Decimal = IIf(dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value Is DBNull.Value, 0, dtGrid.Rows(e.RowIndex).Cells(e.ColumnIndex).Value)
-                            ' A per-unit price is multiplied by the volume, a per-lot price
-                            ' divided by it; a blank edited cell counts as 0.
                             dtGrid.Rows(e.RowIndex).Cells(cName).Value = Math.Round(If(dtGrid.Columns(e.ColumnIndex).Name.Contains("ед"), value * volume, value / volume), 2)
 
 
@@ -201,9 +179,7 @@ Partial Public Class frmВводЛлот
 
                     Dim СуммаЦена As String = ""
                     СуммаЦена = dtGrid.Rows(e.RowIndex).Cells("СуммаЦена").Value.ToString
-                    ' A row with СуммаЦена belongs to a group: the edited column is summed over
-                    ' the group's sub-kinds and written to the first row whose КодВидИсп shares
-                    ' the prefix (the group head), with a zero total shown as blank.
+                    ' итог группы по ценам пишется в строку группы; нулевой итог - пусто
                     If СуммаЦена <> "" Then
                         Dim valSumm = (From x In ds.Tables("ВидыИспользования")
                        Where x.Field(Of String)("СуммаЦена") Like СуммаЦена.Substring(0, 2) & "*"
@@ -215,7 +191,7 @@ Partial Public Class frmВводЛлот
                         dtGrid.Rows(iRow).Cells(e.ColumnIndex).Value = IIf(valSumm = 0, DBNull.Value, valSumm)
                     Else
 
-                        ' Rows outside a group are summed over top-level rows only.
+                        ' вне группы - сумма по строкам видов (код на 000000)
                         Dim valSumm = (From x In ds.Tables("ВидыИспользования")
                                        Where (x.Field(Of String)("КодВидИсп") Like ("*" & "000000"))
                                        Select x.Field(Of Decimal?)(dtGrid.Columns(e.ColumnIndex).Name)).Sum
@@ -226,9 +202,7 @@ Partial Public Class frmВводЛлот
                         Dim col = dtGrid.Columns(e.ColumnIndex).Name
                         If col.Contains("Цена_нач_ставка") Then
 
-                            ' Only lot columns update the summary here; the per-unit box is the
-                            ' lot total over txtbox_Sqrl, e.g. 5000 / 2.5 = 2000. A non-numeric or
-                            ' non-positive Sqrl leaves that box unchanged.
+                            ' итоговые поля: за лот - сумма, за га - сумма / площадь лота
                             If col.Contains("лот") Then
                                 Price21_ = valSumm.Value
 
@@ -269,17 +243,11 @@ Partial Public Class frmВводЛлот
             End If
 
         Catch ex As Exception
-            ' Any failure stops the remaining steps for this edit and is reported in a message box
-            ' rather than raised.
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Ошибки")
         End Try
 
     End Sub
-    ''' <summary>
-    ''' Copies a grid cell into the matching ВидыИспользования row, volumes and area rounded to 4
-    ''' places and prices to 2. An empty cell leaves the table untouched, text that does not parse
-    ''' is stored as 0, and any error is swallowed.
-    ''' </summary>
+    ''' <summary>Записывает значение ячейки грида в таблицу ВидыИспользования (объём и площадь - 4 знака, цены - 2).</summary>
     Private Sub m_setValue(ByVal rInd As Integer, ByVal cInd As Integer)
 
         Dim v = 0D
@@ -306,10 +274,7 @@ Partial Public Class frmВводЛлот
     Private Sub dtGrid_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dtGrid.CellValidated
     End Sub
 
-    ''' <summary>
-    ''' Zero volumes, areas and prices display as blank: a cell comparing equal to "0" is set to
-    ''' DBNull, which raises CellValueChanged again with an empty value.
-    ''' </summary>
+    ''' <summary>Нулевые объёмы, площади и цены показываются пустыми.</summary>
     Private Sub dtGrid_CellFormatting(ByVal sender As Object, _
                                       ByVal e As System.Windows.Forms.DataGridViewCellFormattingEventArgs) Handles dtGrid.CellFormatting
 
@@ -333,7 +298,6 @@ Partial Public Class frmВводЛлот
 
 
     Private Sub checkbox_Empty_CheckedChanged(sender As Object, e As EventArgs) Handles checkbox_Empty.CheckedChanged
-        ' A checked box passes 1 to m_Фильтры, unchecked passes 0.
         m_Фильтры(IIf(sender.Checked, 1, 0))
 
     End Sub
