@@ -221,21 +221,12 @@ Partial Public Class frmВводЛлот
                     Next
 
 
-                    Dim Price01t_, Price02t_, Price03t_, Price04t_, Price05t_, Price06t_ As Decimal
-                    Price01t_ = 0 : Price02t_ = 0 : Price03t_ = 0
-                    Price04t_ = 0 : Price05t_ = 0 : Price06t_ = 0
                     cmd.CommandText = String.Format(deleteFromQuery, EscapeQuotes(codeYear), EscapeQuotes(codeSub), EscapeQuotes(cmbox_Лесничество.SelectedItem(1).ToString), convertDate(aukDate), EscapeQuotes(aukNum), EscapeQuotes(aukLes), txtbox_NumLot.Text)
                     cmd.ExecuteNonQuery()
                     cmd.CommandText = String.Format(insertIntoQuery, codeYear, codeSub, cmbox_Лесничество.SelectedItem(1).ToString,
                                    convertDate(aukDate), aukNum, aukLes, txtbox_NumLot.Text)
                     For Each row_ In rows
                         cmd.Parameters.Clear()
-                        Price01t_ = IIf(row_("Цена_нач_ставка_ед") Is DBNull.Value, 0, row_("Цена_нач_ставка_ед"))
-                        Price02t_ = IIf(row_("Цена_начальная_ед") Is DBNull.Value, 0, row_("Цена_начальная_ед"))
-                        Price03t_ = IIf(row_("Цена_аукциона_ед") Is DBNull.Value, 0, row_("Цена_аукциона_ед"))
-                        Price04t_ = IIf(row_("Цена_нач_ставка_лот") Is DBNull.Value, 0, row_("Цена_нач_ставка_лот"))
-                        Price05t_ = IIf(row_("Цена_начальная_лот") Is DBNull.Value, 0, row_("Цена_начальная_лот"))
-                        Price06t_ = IIf(row_("Цена_аукциона_лот") Is DBNull.Value, 0, row_("Цена_аукциона_лот"))
                         cmd.CommandText = String.Format("INSERT INTO ВидыИспользования" &
             "(Год, КодСубъектаРФ, КодЛесничества, Аукцион_Дата, Аукцион_Номер, КодЛесничестваАук, Лот_Номер, КодВидИсп, УстЕжОбъём, Площадь_га, " &
             "Цена_нач_ставка_ед, Цена_начальная_ед, Цена_аукциона_ед, " &
@@ -260,8 +251,6 @@ Partial Public Class frmВводЛлот
                 Catch eq As Exception
                     oleDbTrans.Rollback()
                     Return vbNewLine & vbNewLine & eq.Message.ToString
-                Finally
-
                 End Try
             End Using
 

@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 Partial Public Class frmВводЛлот
     Inherits System.Windows.Forms.Form
 
@@ -17,7 +15,6 @@ Partial Public Class frmВводЛлот
 
             Dim cPF As String = IIf(cmbox_Ed.SelectedItem = "За единицу измерения", "лот", "ед")
             Dim NameGridColumn = dtGrid.Columns(e.ColumnIndex).Name
-            Dim КодВидИсп As String = dtGrid.Rows(e.RowIndex).Cells("КодВидИсп").Value.ToString
             ' пересчитываются только объём, площадь и цены
             If New String() {"УстЕжОбъём", "Площадь_га",
                             "Цена_нач_ставка_ед", "Цена_начальная_ед", "Цена_аукциона_ед",
@@ -37,15 +34,13 @@ Partial Public Class frmВводЛлот
                     If dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value.ToString = "" _
                         Or dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value.ToString = "0" Then
 
-                        Dim canClear = True
-
                         For Each colName In {"Цена_нач_ставка_ед", "Цена_начальная_ед", "Цена_аукциона_ед",
                                              "Цена_нач_ставка_лот", "Цена_начальная_лот", "Цена_аукциона_лот"}
                             ' при пустом объёме очищаются вычисляемые цены
                             If Not colName.Contains(postFix) _
                             AndAlso dtGrid.Rows(e.RowIndex).Cells(colName).Value.ToString <> "" Then
 
-                                dtGrid.Rows(e.RowIndex).Cells(colName).Value = DBNull.Value : canClear = False
+                                dtGrid.Rows(e.RowIndex).Cells(colName).Value = DBNull.Value
                             End If
                         Next ' цена обнуляется
                     Else
@@ -81,8 +76,6 @@ Partial Public Class frmВводЛлот
 
 
 
-                    Dim area = 0D
-                    area = dtGrid.Rows(e.RowIndex).Cells("УстЕжОбъём").Value
                     ' цена за лот = цена за единицу × объём, и обратно
                     For Each v In {"Цена_нач_ставка_", "Цена_начальная_", "Цена_аукциона_"}
                         If dtGrid.Rows(e.RowIndex).Cells(v & postFix).Value IsNot DBNull.Value Then
@@ -269,9 +262,6 @@ Partial Public Class frmВводЛлот
         Catch ex As Exception
 
         End Try
-    End Sub
-
-    Private Sub dtGrid_CellValidated(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dtGrid.CellValidated
     End Sub
 
     ''' <summary>Нулевые объёмы, площади и цены показываются пустыми.</summary>
