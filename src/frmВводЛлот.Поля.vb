@@ -173,7 +173,7 @@ Partial Public Class frmВводЛлот
                     conn.Open()
 
                     '-- Если уже существует, то Удаляем таблицу
-                    If ds.Tables.Contains("ВидыИспользования") = True Then
+                    If ds.Tables.Contains("ВидыИспользования") Then
                         ds.Tables.Remove("ВидыИспользования")
                     End If
 
@@ -195,10 +195,6 @@ Partial Public Class frmВводЛлот
                     '-- открываем, выполняем и закрываем
                     Using adp As New OleDbDataAdapter(strQueryView, conn)
 
-                        '-- удаляем таблицу из DS, если она там есть
-                        If ds.Tables.Contains("ВидыИспользования") = True Then
-                            ds.Tables.Remove("ВидыИспользования")
-                        End If
                         adp.Fill(ds, "ВидыИспользования")
                     End Using
 
@@ -371,7 +367,7 @@ Partial Public Class frmВводЛлот
                     dtGrid.Rows(indexRowGrid).Cells(strCenaAuk & Ed).Style.BackColor =
                         IIf(
                         flagPositionCena = False, Color.Silver,
-                            (IIf((strEd = Ed), IIf(flagCena = True, SystemColors.Window, Color.Silver), Color.Silver))
+                            (IIf((strEd = Ed), IIf(flagCena, SystemColors.Window, Color.Silver), Color.Silver))
                     )
                 Next
             Next
@@ -398,7 +394,7 @@ Partial Public Class frmВводЛлот
                                         "UNION SELECT '00', '(Все)' FROM Сп_ВидИспользования;", conn
                                                  )
                     '-- удаляем таблицу из DS, если она там есть
-                    If ds.Tables.Contains("Сп_ВидИспользования") = True Then
+                    If ds.Tables.Contains("Сп_ВидИспользования") Then
                         ds.Tables.Remove("Сп_ВидИспользования")
                     End If
 

@@ -25,11 +25,9 @@ Partial Public Class frmВводЛлот
     End Sub
     Private Sub txtbox_NumLot_Leave(sender As Object, e As EventArgs) Handles txtbox_NumLot.Leave  'номер лота
         If Trim(sender.Text) <> String.Empty Then
-            If Trim(sender.Text) <> String.Empty Then
-                If Val(sender.Text) > 32766 Then
-                    MsgBox("Номер лота не должен превышать 32766", MsgBoxStyle.Exclamation, "Ошибка ввода")
-                    sender.Focus()
-                End If
+            If Val(sender.Text) > 32766 Then
+                MsgBox("Номер лота не должен превышать 32766", MsgBoxStyle.Exclamation, "Ошибка ввода")
+                sender.Focus()
             End If
         End If
     End Sub

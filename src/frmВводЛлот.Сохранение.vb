@@ -21,9 +21,7 @@ Partial Public Class frmВводЛлот
 
         Dim selectQueryWithoutLes As String = "SELECT Count(*) FROM Лоты WHERE Год='{0}' AND КодСубъектаРФ='{1}' AND Аукцион_Дата={2} AND " &
             "Аукцион_Номер='{3}' AND КодЛесничестваАук='{4}' AND Лот_Номер={5}"
-        Dim conditions As String = "WHERE Год='{0}' AND КодСубъектаРФ='{1}' AND КодЛесничества='{2}' AND Аукцион_Дата={3} AND " &
-            "Аукцион_Номер='{4}' AND КодЛесничестваАук='{5}' AND Лот_Номер={6}"
-        Dim deleteFromQuery As String = "DELETE FROM ВидыИспользования " & conditions
+        Dim deleteFromQuery As String = "DELETE FROM ВидыИспользования " & selectQuery
         'Объявляем выражение, по которому проверяем заполненные поля
         Const rowFilter As String = "УстЕжОбъём<>0 OR Цена_нач_ставка_ед<>0 OR Площадь_га<>0 OR Цена_начальная_ед<>0 OR Цена_аукциона_ед<>0 " &
         "Or Цена_нач_ставка_лот<>0 OR Цена_начальная_лот<>0 OR Цена_аукциона_лот<>0"

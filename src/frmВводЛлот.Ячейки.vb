@@ -8,7 +8,7 @@ Partial Public Class frmВводЛлот
 
         Try
             ' при заполнении формы пересчёт не выполняется
-            If modeLoading = True Then Exit Sub
+            If modeLoading Then Exit Sub
 
             ' postFix - суффикс вводимых столбцов цен, cPF - суффикс вычисляемых
             Dim postFix As String = IIf(cmbox_Ed.SelectedItem = "За единицу измерения", "ед", "лот")
@@ -93,7 +93,7 @@ Partial Public Class frmВводЛлот
                             If dtGrid.Rows(e.RowIndex).Cells("КодВидИсп").Value.ToString.Contains("000000") Then
 
                                 Dim val_sum = (From x In ds.Tables("ВидыИспользования")
-                                                Where x.Field(Of String)("КодВидИсп") Like ("*" & "000000")
+                                                Where x.Field(Of String)("КодВидИсп") Like "*000000"
                                                  Select x.Field(Of Decimal?)(v & postFix)).Sum.Value
                                 If v.Contains("Цена_нач_ставка") Then
                                     If postFix = "ед" Then
@@ -186,7 +186,7 @@ Partial Public Class frmВводЛлот
 
                         ' вне группы - сумма по строкам видов (код на 000000)
                         Dim valSumm = (From x In ds.Tables("ВидыИспользования")
-                                       Where (x.Field(Of String)("КодВидИсп") Like ("*" & "000000"))
+                                       Where (x.Field(Of String)("КодВидИсп") Like "*000000")
                                        Select x.Field(Of Decimal?)(dtGrid.Columns(e.ColumnIndex).Name)).Sum
 
                         'Движение сумм цена за лот
