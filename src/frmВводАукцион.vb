@@ -15,7 +15,7 @@ Public Class frmВводАукцион
         End Set
     End Property
 
-    Private Sub frmAddAuktion_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmВводАукцион_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         'Заголовки
         Me.Text = Параметры.appProject & Параметры.Version & " - " & IIf(mode_ = "new", "Ввод аукциона", "Редактирование аукциона")
@@ -83,11 +83,11 @@ Public Class frmВводАукцион
 
             Using oleConnection As New OleDbConnection(String.Format(Параметры.strConnBD, Параметры.strBD))
                 oleConnection.Open()
-                Dim oleTransation As OleDbTransaction = oleConnection.BeginTransaction(IsolationLevel.ReadCommitted)
+                Dim oleTransaction As OleDbTransaction = oleConnection.BeginTransaction(IsolationLevel.ReadCommitted)
 
                 Dim oleQuery As New OleDbCommand
                 oleQuery.Connection = oleConnection
-                oleQuery.Transaction = oleTransation
+                oleQuery.Transaction = oleTransaction
 
                 Try
                     'Проверка существования записи
@@ -124,13 +124,13 @@ Public Class frmВводАукцион
                     End If
 
                     oleQuery.ExecuteNonQuery()
-                    oleTransation.Commit()
+                    oleTransaction.Commit()
 
                     ' The list is refreshed only after the commit, so it shows the saved row.
                     parent_.m_ДаннВТаблицу()
                     parent_.m_найтиИндекс(txtbox_Auk.Text.ToString, datepicker_Auk.Value.ToShortDateString & " 0:00:00", aukLes)
                 Catch ex As Exception
-                    oleTransation.Rollback()
+                    oleTransaction.Rollback()
                     Return "Ошибка при обновлении данных: " & vbNewLine & ex.Message.ToString
                 End Try
             End Using
