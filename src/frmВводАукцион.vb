@@ -22,21 +22,16 @@ Public Class frmВводАукцион
         lblCaption.Text = IIf(mode_ = "new", "Ввод аукциона", "Редактирование аукциона")
 
         If mode_ = "edit" Then
-            ' aukDate is converted implicitly, so it must be a date string readable in the current
-            ' culture.
+            ' aukDate - строка даты в формате текущей культуры
             datepicker_Auk.Value = aukDate
             txtbox_Auk.Text = aukNum
         Else
-            ' A new record takes the office code from the settings. In edit mode the caller must
-            ' set aukLes.
+            ' Новый аукцион - лесничество из настроек; при изменении aukLes задаёт frmАукционы
             aukLes = Параметры.codeLes
         End If
 
-        'Вводится в рамках отчетного года + прошлый год
+        'Дата: с 1 декабря прошлого года по 31 декабря отчётного года (в текущем году - по сегодня)
         datepicker_Auk.MinDate = New Date(CInt(Параметры.codeYear - 1), 12, 1)
-        ' The date range is 1 December of the previous year up to today for the current year, or
-        ' up to 31 December for a past year. For example, a reporting year of 2023 viewed in 2025
-        ' allows 01.12.2022 to 31.12.2023.
         datepicker_Auk.MaxDate = IIf(Параметры.codeYear <> Year(Now).ToString, New Date(CInt(Параметры.codeYear), 12, 31), Now)
     End Sub
 
@@ -62,9 +57,7 @@ Public Class frmВводАукцион
         Dim strInsert As String = "INSERT INTO Аукционы(Год, КодСубъектаРФ, КодЛесничества, Аукцион_Дата, Аукцион_Номер, ПереченьЛотов) " & _
             "VALUES('{0}', '{1}', '{2}', {3}, ?, '')"
 
-        ' Placeholders {0}-{3} in the WHERE part take the old date, and {4} takes the new one. The
-        ' ? marks are matched by position, so the SET number must be added before the WHERE
-        ' number.
+        ' {0}-{3} - ключ изменяемой записи (старая дата), {4} - новая дата; параметры ?: новый номер, затем старый
         Dim strUpdate As String = "UPDATE Аукционы SET Аукцион_Дата={4}, Аукцион_Номер=? " & strWhere
 
         Dim strSelect As String = "SELECT Count(*) FROM Аукционы " & strWhere
@@ -93,8 +86,6 @@ Public Class frmВводАукцион
                     'Проверка существования записи
                     oleQuery.CommandText = String.Format(strSelect, Параметры.codeYear, Параметры.codeSub, aukLes, _
                     m_Functions.convertDate(datepicker_Auk.Value.ToString))
-                    ' The command is reused, so parameters are cleared before each statement to
-                    ' keep the positional ? marks in step.
                     oleQuery.Parameters.Clear()
                     oleQuery.Parameters.AddWithValue("@Номер", txtbox_Auk.Text.ToString)
 
@@ -116,8 +107,7 @@ Public Class frmВводАукцион
                             m_Functions.convertDate(datepicker_Auk.Value.ToString))
                         oleQuery.Parameters.Clear()
                         oleQuery.Parameters.AddWithValue("@НовыйНомер", txtbox_Auk.Text.ToString)
-                        ' This is the old number, which locates the row being edited. It must come
-                        ' second, after @НовыйНомер.
+                        ' Старый номер - ключ изменяемой записи
                         oleQuery.Parameters.AddWithValue("@Номер", aukNum)
                     Else
                         Return "Ошибка!"
@@ -126,7 +116,7 @@ Public Class frmВводАукцион
                     oleQuery.ExecuteNonQuery()
                     oleTransaction.Commit()
 
-                    ' The list is refreshed only after the commit, so it shows the saved row.
+                    ' Обновить список и встать на сохранённый аукцион
                     parent_.m_ДаннВТаблицу()
                     parent_.m_найтиИндекс(txtbox_Auk.Text.ToString, datepicker_Auk.Value.ToShortDateString & " 0:00:00", aukLes)
                 Catch ex As Exception
@@ -134,7 +124,7 @@ Public Class frmВводАукцион
                     Return "Ошибка при обновлении данных: " & vbNewLine & ex.Message.ToString
                 End Try
             End Using
-            ' An empty string means success, and the click handler then closes the form.
+            ' Пустая строка - сохранено без ошибок
             Return ""
         Catch ex As Exception
             Return ex.Message.ToString
@@ -147,12 +137,12 @@ Public Class frmВводАукцион
 
     Private Sub txtbox_Auk_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtbox_Auk.KeyPress
 
-        ' A slash is accepted only after the first character and skips the digit filter below.
+        ' Косая черта допускается, но не первым символом
         If sender.Text <> "" AndAlso Asc(e.KeyChar) = 47 Then
             Exit Sub
         End If
 
-        ' Only digits, Enter (13) and Backspace (8) get through.
+        ' Остальное - только цифры, Enter и Backspace
         If Not Asc(e.KeyChar) = Keys.Enter AndAlso Not Asc(e.KeyChar) = Keys.Back AndAlso Not IsNumeric(e.KeyChar) Then
             e.Handled = True
         End If
@@ -160,8 +150,6 @@ Public Class frmВводАукцион
 
     Private Sub txtbox_Auk_Leave(sender As Object, e As EventArgs) Handles txtbox_Auk.Leave
         If Not Trim(sender.Text) = String.Empty Then
-            ' Blank input is skipped. A number longer than 6 characters sends focus back to the
-            ' box.
             If sender.Text.ToString.Length > 6 Then
                 MsgBox("Номер аукциона не должен быть больше 6 символов!", MsgBoxStyle.Exclamation, "Ошибка ввода")
                 sender.Focus()

@@ -4,11 +4,10 @@ Public Class frmИмпорт
 
     Private Sub frmИмпорт_Load(sender As Object, e As EventArgs) Handles Me.Load
 
-        ' EnumerateFiles throws if the Загрузка folder under the startup path does not exist.
+        ' Файлы обмена .mdb и .dat (расширение в любом регистре) из папки Загрузка
         Dim files = From file In
                  Directory.EnumerateFiles(Application.StartupPath & "\Загрузка")
                      Select file
-        ' The extension is compared in lower case, so .MDB and .DAT files are listed too.
         Dim fileList = (From file In files
                            Where file.ToString.ToLower.EndsWith(".mdb") Or file.ToString.ToLower.EndsWith(".dat") Select file).ToList
 
@@ -36,7 +35,6 @@ Public Class frmИмпорт
     End Sub
 
     Private Sub frmИмпорт_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        ' Runs on every close, after an import as well as after Закрыть.
         m_ПочиститьОбновить("ЧистПустАукц")
     End Sub
 
