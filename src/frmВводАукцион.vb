@@ -1,4 +1,3 @@
-Imports System.Data.Odbc
 Imports System.Data.OleDb
 Public Class frmВводАукцион
 

@@ -5,11 +5,9 @@ Public Class frmИмпорт
     Private Sub frmИмпорт_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         ' Файлы обмена .mdb и .dat (расширение в любом регистре) из папки Загрузка
-        Dim files = From file In
-                 Directory.EnumerateFiles(Application.StartupPath & "\Загрузка")
-                     Select file
+        Dim files = Directory.EnumerateFiles(Application.StartupPath & "\Загрузка")
         Dim fileList = (From file In files
-                           Where file.ToString.ToLower.EndsWith(".mdb") Or file.ToString.ToLower.EndsWith(".dat") Select file).ToList
+                           Where file.ToLower.EndsWith(".mdb") Or file.ToLower.EndsWith(".dat") Select file).ToList
 
         txtbox_NamePath.Text = "\Загрузка"
         For Each filename As String In fileList
@@ -28,10 +26,6 @@ Public Class frmИмпорт
 
     Private Sub btn_Выход_Click(sender As Object, e As EventArgs) Handles btn_Выход.Click
         Close()
-    End Sub
-
-    Private Sub lstbox_Files_DrawItem(sender As Object, e As DrawItemEventArgs) Handles lstbox_Files.DrawItem
-
     End Sub
 
     Private Sub frmИмпорт_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
