@@ -4,13 +4,10 @@ Public Class frmИмпорт
 
     Private Sub frmИмпорт_Load(sender As Object, e As EventArgs) Handles Me.Load
 
-        ' EnumerateFiles throws if the Загрузка folder under the startup path does not exist.
-        Dim files = From file In
-                 Directory.EnumerateFiles(Application.StartupPath & "\Загрузка")
-                     Select file
-        ' The extension is compared in lower case, so .MDB and .DAT files are listed too.
+        ' Файлы обмена .mdb и .dat (расширение в любом регистре) из папки Загрузка
+        Dim files = Directory.EnumerateFiles(Application.StartupPath & "\Загрузка")
         Dim fileList = (From file In files
-                           Where file.ToString.ToLower.EndsWith(".mdb") Or file.ToString.ToLower.EndsWith(".dat") Select file).ToList
+                           Where file.ToLower.EndsWith(".mdb") Or file.ToLower.EndsWith(".dat") Select file).ToList
 
         txtbox_NamePath.Text = "\Загрузка"
         For Each filename As String In fileList
@@ -31,12 +28,7 @@ Public Class frmИмпорт
         Close()
     End Sub
 
-    Private Sub lstbox_Files_DrawItem(sender As Object, e As DrawItemEventArgs) Handles lstbox_Files.DrawItem
-
-    End Sub
-
     Private Sub frmИмпорт_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
-        ' Runs on every close, after an import as well as after Закрыть.
         m_ПочиститьОбновить("ЧистПустАукц")
     End Sub
 
