@@ -296,7 +296,7 @@ Module m_Functions
         ' period and year are known.
         m_ДоступнФормы(param, codePeriod <> "" And codeYear <> "") 'При сохранении входных параметров делаем доступными
     End Sub
-    Public Sub ИзменитьПериод(param1 As String, param2 As String, Optional mode As Boolean = True)
+    Public Sub ИзменитьПериод(codeYear_ As String, codePeriod_ As String, Optional mode As Boolean = True)
         Dim name() As String = {"Год", "Период"}
         Using cn As New OleDbConnection(String.Format(strConnBD, strBD))
             cn.Open()
@@ -305,8 +305,8 @@ Module m_Functions
             ' There is no WHERE, so every row of с_Вход is updated. This module reads с_Вход as
             ' one settings row.
             cmd.CommandText = String.Format("UPDATE с_Вход SET {0}=?, {1}=?;", name(0), name(1))
-            cmd.Parameters.AddWithValue("@p1", param1)
-            cmd.Parameters.AddWithValue("@p2", param2)
+            cmd.Parameters.AddWithValue("@p1", codeYear_)
+            cmd.Parameters.AddWithValue("@p2", codePeriod_)
             cmd.ExecuteNonQuery()
         End Using
     End Sub
@@ -460,10 +460,10 @@ Module m_Functions
             Using cn As New OleDbConnection(String.Format(strConnBD, strBD))
                 Try
                     cn.Open()
-                    Dim dData As New OleDbCommand("SELECT COUNT(*) FROM Данные_18ГЛР_2_ОбъектыЛУ", cn)
+                    Dim cmd As New OleDbCommand("SELECT COUNT(*) FROM Данные_18ГЛР_2_ОбъектыЛУ", cn)
                     ' True only when the objects table has rows. A failure opening or querying
                     ' returns False without a message.
-                    If dData.ExecuteScalar > 0 Then result = True
+                    If cmd.ExecuteScalar > 0 Then result = True
                 Catch ex As Exception
                     Return result
                 End Try
@@ -578,21 +578,21 @@ Module m_Functions
                         Dim objCmdSelect As OleDbCommand
                         objCmdSelect = New OleDbCommand("SELECT " & cols & " FROM " & strTable, oSourceConn)
                         ' Читаем данные из DataSource в DataTable
-                        Dim dbDataSet As New DataTable
+                        Dim dtSheet As New DataTable
                         Dim objAdapter1 As New OleDbDataAdapter
                         objAdapter1.SelectCommand = objCmdSelect
 
-                        objAdapter1.Fill(dbDataSet)
-                        For Each row As DataRow In dbDataSet.Rows
+                        objAdapter1.Fill(dtSheet)
+                        For Each row As DataRow In dtSheet.Rows
                             str = ""
 
-                            For i As Integer = 0 To dbDataSet.Columns.Count - 1
+                            For i As Integer = 0 To dtSheet.Columns.Count - 1
                                 str += ",?"
                                 ' An empty cell in a column whose name contains "Дата" is sent as
                                 ' DBNull, so the date field gets Null rather than an empty string.
                                 ' All other values are sent as text. One "?" is added per column,
                                 ' so the placeholders match the column list.
-                                cmd.Parameters.AddWithValue("@p" & i, IIf(dbDataSet.Columns(i).ColumnName.ToString.Contains("Дата") And row(i).ToString = "", DBNull.Value, row(i).ToString))
+                                cmd.Parameters.AddWithValue("@p" & i, IIf(dtSheet.Columns(i).ColumnName.ToString.Contains("Дата") And row(i).ToString = "", DBNull.Value, row(i).ToString))
                             Next
 
                             Dim command As String = $"INSERT INTO {sTable} ({cols}) VALUES ({str.Substring(1)})"
@@ -907,11 +907,11 @@ Module m_Functions
                                 ' when the program works on all forests ("00").
                                 If cdLesIn = "00" Then cdLes_tbl = cdLesn_param Else cdLes_tbl = cdLesIn
 
-                                Dim cmd_del_4 As New OleDbCommand
-                                cmd_del_4.Connection = cn
+                                Dim cmd As New OleDbCommand
+                                cmd.Connection = cn
                                 For i As Integer = 0 To lstTbl.Count - 1
                                     sql = "" : countTbl = 0
-                                    cmd_del_4.Parameters.Clear()
+                                    cmd.Parameters.Clear()
                                     ' Each table is first cleared for the scope being replaced.
                                     ' With target forest "00" the whole table is cleared.
                                     ' Otherwise only the rows of the subject are cleared, narrowed
@@ -922,16 +922,16 @@ Module m_Functions
                                         sql = "DELETE FROM  " & lstTbl.Item(i)
                                     Else
                                         sql = "DELETE FROM  " & lstTbl.Item(i) & " WHERE КодСубъектаРФ =?" & IIf(cdLesn_param = "00", "", " AND КодЛесничества =?")
-                                        cmd_del_4.Parameters.AddWithValue("@sub", codeSub)
-                                        If cdLesn_param <> "00" Then cmd_del_4.Parameters.AddWithValue("@les", cdLesn_param)
+                                        cmd.Parameters.AddWithValue("@sub", codeSub)
+                                        If cdLesn_param <> "00" Then cmd.Parameters.AddWithValue("@les", cdLesn_param)
                                     End If
-                                    cmd_del_4.CommandText = sql
-                                    countTbl = cmd_del_4.ExecuteNonQuery() 'Удаляем
+                                    cmd.CommandText = sql
+                                    countTbl = cmd.ExecuteNonQuery() 'Удаляем
                                     Console.WriteLine($"        del: {countTbl}")
 
 
                                     countTbl = 0
-                                    cmd_del_4.Parameters.Clear()
+                                    cmd.Parameters.Clear()
                                     ' Copies rows from the incoming file through Jet's
                                     ' external-database syntax. The RIGHT JOIN, filtered on both
                                     ' key columns being Null, keeps only incoming rows whose
@@ -946,11 +946,11 @@ Module m_Functions
                                         "AND (" & lstTbl.Item(i) & ".КодЛесничества = Dog.КодЛесничества)  " &
                                         " WHERE (((" & lstTbl.Item(i) & ".КодСубъектаРФ) Is Null) AND ((" & lstTbl.Item(i) & ".КодЛесничества) Is Null)) " &
                                             IIf(cdLes_tbl = "00", "", " AND Dog.КодЛесничества=?") & ")"
-                                    If cdLes_tbl <> "00" Then cmd_del_4.Parameters.AddWithValue("@les", cdLes_tbl)
+                                    If cdLes_tbl <> "00" Then cmd.Parameters.AddWithValue("@les", cdLes_tbl)
 
-                                    cmd_del_4.CommandText = sql
+                                    cmd.CommandText = sql
 
-                                    countTbl = cmd_del_4.ExecuteNonQuery() 'Добавляем
+                                    countTbl = cmd.ExecuteNonQuery() 'Добавляем
 
                                     Console.WriteLine($"        ins: {countTbl}")
                                     WriterTXT(fileProtocol, $"{"Импортировано:"}{"".PadLeft(11, " ")}{countTbl & " строк в таблицу " & lstTbl.Item(i)}", True)
@@ -1015,17 +1015,17 @@ Module m_Functions
     ''' <summary>
     ''' Проверка файла БД на соответствие БД 18 ГЛР
     ''' </summary>
-    ''' <param name="nameBD">полный путь до имени БД</param>
+    ''' <param name="pathBD">полный путь до имени БД</param>
     ''' <param name="codeSub">код субъекта для сравнения</param>
     ''' <returns>пустая строка - если БД прошла проверку, текст ошибки - если нет</returns>
-    Public Function ПроверкаНа13ОИП(ByVal nameBD As String, ByVal codeSub As String, ByRef cdLes As String, ByRef version_Imp As String, ByRef paramNotSub As Boolean) As String
+    Public Function ПроверкаНа13ОИП(ByVal pathBD As String, ByVal codeSub As String, ByRef cdLes As String, ByRef version_Imp As String, ByRef paramNotSub As Boolean) As String
         Try
             ' tablesCount counts down once for each required table found in the schema. Any value
             ' other than zero means at least one required table is missing. Extra tables in the
             ' file do not matter.
             Dim tables() As String = {"с_Вход", "с_Версия", "Данные_18ГЛР_1_ПлощадьЛесн", "Данные_18ГЛР_2_ОбъектыЛУ", "Данные_18ГЛР_3_ПлощадьЛУ", "Год", "Словарь_Лесничеств", "Словарь_СубъектовРФ"}
             Dim tablesCount As Integer = tables.Count
-            Using cn As New OleDbConnection(String.Format(strConnBD, nameBD))
+            Using cn As New OleDbConnection(String.Format(strConnBD, pathBD))
                 cn.Open()
 
                 'Дата-таблица и строчка, в которой и название таблицы находится
@@ -1036,7 +1036,7 @@ Module m_Functions
                         If dt.Rows(i)("TABLE_NAME").ToString() = tables(j) Then tablesCount -= 1
                     Next
                 Next
-                If tablesCount <> 0 Then Return "База не явлется БД 18-ГЛР или база повреждена: " & nameBD
+                If tablesCount <> 0 Then Return "База не явлется БД 18-ГЛР или база повреждена: " & pathBD
 
 
                 ' с_Версия and с_Вход are cross-joined, so every combination of rows is checked.
@@ -1049,13 +1049,13 @@ Module m_Functions
                 Do While dr.Read()
                     ' The base code and the subject must match on every row. The first mismatch
                     ' returns at once.
-                    If appCodeBD <> dr(1).ToString Then Return "Загружаемый файл не является файлом АРМ 18 ГЛР: " & nameBD
+                    If appCodeBD <> dr(1).ToString Then Return "Загружаемый файл не является файлом АРМ 18 ГЛР: " & pathBD
                     version_Imp = dr(0).ToString
                     'проверка совпадают ли коды субъектов (в файле-источнике и в нашей базе)
                     If codeSub <> dr(2).ToString Then
                         ' paramNotSub is set only on this path. The caller uses it to tell a
                         ' foreign-subject file apart from other failures.
-                        paramNotSub = True : Return "Загружаемый файл пренадлежит другому субъекту: " & nameBD
+                        paramNotSub = True : Return "Загружаемый файл пренадлежит другому субъекту: " & pathBD
                     End If
                     cdLes = dr(3).ToString
                 Loop
@@ -1074,14 +1074,14 @@ Module m_Functions
                     Loop
                     dr.Close()
                 Next
-                If countTbl = 0 Then Return "Загружаемый файл не содержит информации по выбранной организации." & nameBD
+                If countTbl = 0 Then Return "Загружаемый файл не содержит информации по выбранной организации." & pathBD
                 Return ""
             End Using
 
         Catch ex As Exception
             ' Any exception, including an unreadable or locked file, becomes this one message,
             ' with the path appended directly after the text.
-            Return "Ошибка при проверке БД" & nameBD
+            Return "Ошибка при проверке БД" & pathBD
         End Try
     End Function
 
@@ -1152,7 +1152,7 @@ Module m_Functions
     ''' Returns "" on success or when there is nothing to check, otherwise the exception message.
     ''' The report file is opened only when at least one error row exists.
     ''' </summary>
-    Public Function m_ЗаполнитьКонтроль(Optional ByVal msqShow As Boolean = True) As String
+    Public Function m_ЗаполнитьКонтроль(Optional ByVal msgShow As Boolean = True) As String
         ' Every SELECT in listSel runs as INSERT INTO с_Контроль with this column list prepended.
         ' Each SELECT must therefore return year, subject, forest, error code and comment in this
         ' order. The first entry empties the table and runs without the prefix.
@@ -1168,7 +1168,7 @@ Module m_Functions
             "SELECT с_Вход.Год, SqrLes.КодСубъектаРФ, SqrLes.КодЛесничества, '002' AS КодОшибки, 'Не заполнена площадь лесничества' AS Комментарий FROM с_Вход INNER JOIN (Данные_18ГЛР_1_ПлощадьЛесн RIGHT JOIN (SELECT Данные_18ГЛР_3_ПлощадьЛУ.КодСубъектаРФ, Данные_18ГЛР_3_ПлощадьЛУ.КодЛесничества, Sum([1_Разряд]+[2_Разряд]+[3_Разряд]) AS Площадь FROM Данные_18ГЛР_3_ПлощадьЛУ GROUP BY Данные_18ГЛР_3_ПлощадьЛУ.КодСубъектаРФ, Данные_18ГЛР_3_ПлощадьЛУ.КодЛесничества)  AS SqrLes ON (Данные_18ГЛР_1_ПлощадьЛесн.КодСубъектаРФ = SqrLes.КодСубъектаРФ) AND (Данные_18ГЛР_1_ПлощадьЛесн.КодЛесничества = SqrLes.КодЛесничества)) ON с_Вход.КодСубъектаРФ = SqrLes.КодСубъектаРФ WHERE ((Not (SqrLes.Площадь) Is Null) AND ((Данные_18ГЛР_1_ПлощадьЛесн.ПлощадьЛУ) Is Null));",
             "SELECT с_Вход.Год, Данные_18ГЛР_1_ПлощадьЛесн.КодСубъектаРФ, Данные_18ГЛР_1_ПлощадьЛесн.КодЛесничества, '003' AS КодОшибки, 'Не заполнена площадь объектов ЛУ' AS Комментарий FROM с_Вход INNER JOIN (Данные_18ГЛР_1_ПлощадьЛесн LEFT JOIN (SELECT Данные_18ГЛР_3_ПлощадьЛУ.КодСубъектаРФ, Данные_18ГЛР_3_ПлощадьЛУ.КодЛесничества, Sum([1_Разряд]+[2_Разряд]+[3_Разряд]) AS Площадь FROM Данные_18ГЛР_3_ПлощадьЛУ GROUP BY Данные_18ГЛР_3_ПлощадьЛУ.КодСубъектаРФ, Данные_18ГЛР_3_ПлощадьЛУ.КодЛесничества)  AS SqrLes ON (Данные_18ГЛР_1_ПлощадьЛесн.КодСубъектаРФ = SqrLes.КодСубъектаРФ) AND (Данные_18ГЛР_1_ПлощадьЛесн.КодЛесничества = SqrLes.КодЛесничества)) ON с_Вход.КодСубъектаРФ = Данные_18ГЛР_1_ПлощадьЛесн.КодСубъектаРФ WHERE (((SqrLes.Площадь) Is Null) AND (Not (Данные_18ГЛР_1_ПлощадьЛесн.ПлощадьЛУ) Is Null));"}
 
-        Dim dt_М As System.Data.DataTable
+        Dim dt_Контроль As System.Data.DataTable
 
         Dim cntRows As Integer = 0
         Dim cntUpdated As Integer = 0
@@ -1183,7 +1183,7 @@ Module m_Functions
                 ' checks are skipped and "" is returned, and с_Контроль keeps its previous rows.
                 cmdSel.CommandText = "SELECT COUNT(*) FROM (SELECT Данные_18ГЛР_1_ПлощадьЛесн.КодСубъектаРФ, Данные_18ГЛР_1_ПлощадьЛесн.КодЛесничества FROM Данные_18ГЛР_1_ПлощадьЛесн UNION SELECT Данные_18ГЛР_2_ОбъектыЛУ.КодСубъектаРФ, Данные_18ГЛР_2_ОбъектыЛУ.КодЛесничества FROM Данные_18ГЛР_2_ОбъектыЛУ) as D1;"
                 If cmdSel.ExecuteScalar = 0 Then
-                    If msqShow Then
+                    If msgShow Then
                         MsgBox("В базе нет площади лесничеств для контроля", MsgBoxStyle.Information, "Контроль")
                     End If
                     Return ""
@@ -1195,10 +1195,10 @@ Module m_Functions
                 Next
                 ' The report is read back through m_ВзятьКонтроль. Besides the stored columns, it
                 ' must supply НаименованиеЛесничества and ТекстОшибки, which are used below.
-                Using cmd As New OleDbDataAdapter("SELECT * FROM m_ВзятьКонтроль", cn)
-                    dt_М = New DataTable("с_Контроль")
-                    cmd.Fill(dt_М)
-                    cntRows = dt_М.Rows.Count
+                Using dAd As New OleDbDataAdapter("SELECT * FROM m_ВзятьКонтроль", cn)
+                    dt_Контроль = New DataTable("с_Контроль")
+                    dAd.Fill(dt_Контроль)
+                    cntRows = dt_Контроль.Rows.Count
                 End Using
 
                 If cntRows > 0 Then
@@ -1207,16 +1207,16 @@ Module m_Functions
                     ' Overwrites the report file, leaving one line with a single space. Everything
                     ' else is appended.
                     WriterTXT(file_ОшибокКонтроля, " ", False)
-                    If dt_М.Rows.Count > 0 Then
+                    If dt_Контроль.Rows.Count > 0 Then
 
                         ' nameSub is set here from the subject combo text. m_ЗаполнитьКонтроль_аук
                         ' writes nameSub without setting it.
                         nameSub = L_program.Кавычки(frmГлавная.cmbox_Субъект.Text)
-                        WriterTXT(file_ОшибокКонтроля, nameSub + "".PadLeft(3, " ") & "Дата проверки: " & Now.ToShortTimeString & "".PadLeft(12, " ") & "Всего ошибок: " & dt_М.Rows.Count.ToString(), True)
+                        WriterTXT(file_ОшибокКонтроля, nameSub + "".PadLeft(3, " ") & "Дата проверки: " & Now.ToShortTimeString & "".PadLeft(12, " ") & "Всего ошибок: " & dt_Контроль.Rows.Count.ToString(), True)
                         WriterTXT(file_ОшибокКонтроля, "", True)
                         Dim textErr As String = ""
 
-                        For Each itm As DataRow In dt_М.Rows
+                        For Each itm As DataRow In dt_Контроль.Rows
                             ' A forest header is written each time the forest name changes, so
                             ' rows must arrive ordered by forest to get one header per forest.
                             ' Names containing "субъект" get a blank line but no header.
@@ -1241,7 +1241,7 @@ Module m_Functions
                     End If
 
                 Else
-                    If msqShow Then MsgBox("Нет ошибок.", MsgBoxStyle.Information, "Контроль")
+                    If msgShow Then MsgBox("Нет ошибок.", MsgBoxStyle.Information, "Контроль")
                 End If
 
                 Return ""
@@ -1257,7 +1257,7 @@ Module m_Functions
     ''' Same flow as m_ЗаполнитьКонтроль, applied to auctions. It runs only when Аукционы has rows,
     ''' and it returns "" or the exception message.
     ''' </summary>
-    Public Function m_ЗаполнитьКонтроль_аук(Optional ByVal msqShow As Boolean = True) As String
+    Public Function m_ЗаполнитьКонтроль_аук(Optional ByVal msgShow As Boolean = True) As String
         Dim SqlText As String = "INSERT INTO с_Контроль (Год, КодСубъектаРФ, КодЛесничества, Аукцион_Дата, Аукцион_Номер, КодОшибки, Комментарий) "
 
         ' Error 001: the start price per unit lies outside minimum × min coefficient and maximum ×
@@ -1283,7 +1283,7 @@ Module m_Functions
                                                                     " AS Vw ON (Lt.Лот_Номер = Vw.Лот_Номер) AND (Lt.КодЛесничества = Vw.КодЛесничества) AND (Lt.Аукцион_Номер = Vw.Аукцион_Номер) AND (Lt.Аукцион_Дата = Vw.Аукцион_Дата) AND (Lt.КодЛесничестваАук = Vw.КодЛесничестваАук) AND (Lt.КодСубъектаРФ = Vw.КодСубъектаРФ) AND (Lt.Год = Vw.Год) WHERE (((Lt.Площадь_га)<>[Vw].[Площадь]));",
                                                                     "SELECT DISTINCT Vw.Год, Vw.КодСубъектаРФ, Vw.КодЛесничестваАук, Vw.Аукцион_Дата, Vw.Аукцион_Номер, '004' AS КодОшибки, 'В лоте '+Str(Vw.Лот_Номер) AS Комментарий FROM (SELECT Vw.Год, Vw.КодСубъектаРФ, Vw.КодЛесничестваАук, Vw.Аукцион_Дата, Vw.Аукцион_Номер, Vw.КодЛесничества, Vw.Лот_Номер, IIf([Vw.Площадь_га]=0,0,Vw.УстЕжОбъём/Vw.Площадь_га) AS Res, Sp.КодСтроки FROM ВидыИспользования AS Vw INNER JOIN Сп_ВидИспользования AS Sp ON Vw.КодВидИсп = Sp.КодВидИсп )  AS Vw WHERE ((Vw.Res>20 Or Vw.Res<0.001) AND Vw.КодСтроки='001')",
                                                                     "SELECT Лоты.Год, Лоты.КодСубъектаРФ, Лоты.КодЛесничестваАук, Лоты.Аукцион_Дата, Лоты.Аукцион_Номер, '005' AS КодОшибки, 'В лоте '+Str([Лоты].[Лот_Номер])+' заявителей больше одного ('+Trim(Str([Лоты].[КолЗаявителей]))+'), а начальная цена такая же, как итоговая' AS Комментарий FROM(Лоты) WHERE ((([Цена_начальная_ед]-[Цена_аукциона_ед])=0) AND ((Лоты.КолЗаявителей)>1));"}
-        Dim dt_М As System.Data.DataTable
+        Dim dt_Контроль As System.Data.DataTable
 
         Dim cntRows As Integer = 0
         Dim cntUpdated As Integer = 0
@@ -1296,7 +1296,7 @@ Module m_Functions
                 cmdSel.Connection = cn
                 cmdSel.CommandText = "SELECT COUNT(*) FROM Аукционы;"
                 If cmdSel.ExecuteScalar = 0 Then
-                    If msqShow Then
+                    If msgShow Then
                         MsgBox("В базе нет аукционов для контроля", MsgBoxStyle.Information, "Контроль")
                     End If
                     Return ""
@@ -1309,25 +1309,25 @@ Module m_Functions
 
                 Next
 
-                Using cmd As New OleDbDataAdapter("SELECT * FROM m_ВзятьКонтроль", cn)
-                    dt_М = New DataTable("с_Контроль")
-                    cmd.Fill(dt_М)
-                    cntRows = dt_М.Rows.Count
+                Using dAd As New OleDbDataAdapter("SELECT * FROM m_ВзятьКонтроль", cn)
+                    dt_Контроль = New DataTable("с_Контроль")
+                    dAd.Fill(dt_Контроль)
+                    cntRows = dt_Контроль.Rows.Count
                 End Using
 
                 If cntRows > 0 Then
                     Cursor.Current = Cursors.WaitCursor
                     If Not IO.File.Exists(file_ОшибокКонтроля) Then IO.File.Create(file_ОшибокКонтроля).Close()
                     WriterTXT(file_ОшибокКонтроля, " ", False)
-                    If dt_М.Rows.Count > 0 Then
+                    If dt_Контроль.Rows.Count > 0 Then
 
                         ' nameSub holds whatever m_ЗаполнитьКонтроль or other code last stored in
                         ' it.
-                        WriterTXT(file_ОшибокКонтроля, nameSub + "".PadLeft(3, " ") & "Дата проверки: " & Now.ToShortTimeString & "".PadLeft(12, " ") & "Всего ошибок: " & dt_М.Rows.Count.ToString(), True)
+                        WriterTXT(file_ОшибокКонтроля, nameSub + "".PadLeft(3, " ") & "Дата проверки: " & Now.ToShortTimeString & "".PadLeft(12, " ") & "Всего ошибок: " & dt_Контроль.Rows.Count.ToString(), True)
                         WriterTXT(file_ОшибокКонтроля, "", True)
                         Dim textErr As String = ""
 
-                        For Each itm As DataRow In dt_М.Rows
+                        For Each itm As DataRow In dt_Контроль.Rows
                             ' An auction header is written whenever the auction number or the
                             ' first ten characters of the date text change. The header is the
                             ' number, three spaces, then those ten characters.
@@ -1365,7 +1365,7 @@ Module m_Functions
                     End If
 
                 Else
-                    If msqShow Then MsgBox("Нет ошибок.", MsgBoxStyle.Information, "Контроль")
+                    If msgShow Then MsgBox("Нет ошибок.", MsgBoxStyle.Information, "Контроль")
                 End If
 
                 Return ""
@@ -1390,7 +1390,7 @@ Module m_Functions
         Dim indexCh As Integer = 0
         Dim dtAuk_Mn As DateTime
         Dim aukName_Mn As String = ""
-        Dim commandСount As OleDbCommand
+        Dim cmd As OleDbCommand
         '1) проверяем на повтор лотов
         '2) создаем аукцион (при необходимости) в аукционах Лесн="00" 
         '3) теперь загоняем при наличии чек-бокс все лоты (в случае ошибки выводим коды лотов - остальное загоняем)
@@ -1419,78 +1419,78 @@ Module m_Functions
 
                     Using cn As New OleDbConnection(String.Format(strConnBD, strBD))
                         cn.Open()
-                        commandСount = New OleDbCommand
-                        commandСount.Connection = cn
+                        cmd = New OleDbCommand
+                        cmd.Connection = cn
                         ' Creates the central auction with an empty lot list when none exists for
                         ' this year, subject, date and number. The date is spliced in as a Jet
                         ' literal, while the other values go as positional parameters.
-                        commandСount.CommandText = $"SELECT COUNT(Год) FROM Аукционы  WHERE Год =? And КодСубъектаРФ = ? And КодЛесничества = '00' AND Аукцион_Дата={dateConvert(dtAuk_Mn)} AND  Аукцион_Номер=?"
-                        commandСount.Parameters.Clear()
-                        commandСount.Parameters.AddWithValue("@year", codeYear)
-                        commandСount.Parameters.AddWithValue("@sub", codeSub)
-                        commandСount.Parameters.AddWithValue("@auk", aukName_Mn)
-                        If commandСount.ExecuteScalar = 0 Then
-                            commandСount.CommandText = $"INSERT INTO Аукционы (Год, КодСубъектаРФ, КодЛесничества, Аукцион_Дата, Аукцион_Номер, ПереченьЛотов) VALUES (?,?,'00',{dateConvert(dtAuk_Mn)},?,'')"
-                            commandСount.Parameters.Clear()
-                            commandСount.Parameters.AddWithValue("@year", codeYear)
-                            commandСount.Parameters.AddWithValue("@sub", codeSub)
-                            commandСount.Parameters.AddWithValue("@auk", aukName_Mn)
-                            commandСount.ExecuteNonQuery()
+                        cmd.CommandText = $"SELECT COUNT(Год) FROM Аукционы  WHERE Год =? And КодСубъектаРФ = ? And КодЛесничества = '00' AND Аукцион_Дата={dateConvert(dtAuk_Mn)} AND  Аукцион_Номер=?"
+                        cmd.Parameters.Clear()
+                        cmd.Parameters.AddWithValue("@year", codeYear)
+                        cmd.Parameters.AddWithValue("@sub", codeSub)
+                        cmd.Parameters.AddWithValue("@auk", aukName_Mn)
+                        If cmd.ExecuteScalar = 0 Then
+                            cmd.CommandText = $"INSERT INTO Аукционы (Год, КодСубъектаРФ, КодЛесничества, Аукцион_Дата, Аукцион_Номер, ПереченьЛотов) VALUES (?,?,'00',{dateConvert(dtAuk_Mn)},?,'')"
+                            cmd.Parameters.Clear()
+                            cmd.Parameters.AddWithValue("@year", codeYear)
+                            cmd.Parameters.AddWithValue("@sub", codeSub)
+                            cmd.Parameters.AddWithValue("@auk", aukName_Mn)
+                            cmd.ExecuteNonQuery()
                         End If
 
                         'Объединяем ВСЕ Лоты в Центральном Аукционе, а затем смортрим ниже - удаляем аукционы с 00 лесничеством, если они приносили лоты в ЦА
-                        For Each fld As Integer In lstIntegr
-                            strLesCh = dtview.Rows(fld).Cells(2).Value.ToString 'в каждом отмеченном аукционе свой код лесничества
+                        For Each idxRow As Integer In lstIntegr
+                            strLesCh = dtview.Rows(idxRow).Cells(2).Value.ToString 'в каждом отмеченном аукционе свой код лесничества
                             ' An auction whose lot numbers already occur in the central auction is
                             ' not merged.
-                            commandСount.CommandText = $"SELECT * FROM (SELECT КодЛесничества, Лот_Номер FROM Лоты WHERE Год=? AND КодСубъектаРФ=? AND КодЛесничестваАук='00' AND Аукцион_Дата={dateConvert(dtAuk_Mn)} AND Аукцион_Номер=?)  AS Tbl_Mn INNER JOIN (SELECT КодЛесничества, Лот_Номер FROM Лоты WHERE Год=? AND КодСубъектаРФ=? AND КодЛесничестваАук=? AND Аукцион_Дата={dateConvert(dtview.Rows(fld).Cells(4).Value.ToString)} AND Аукцион_Номер=?)  AS Tbl_In ON (Tbl_Mn.Лот_Номер = Tbl_In.Лот_Номер);"
-                            commandСount.Parameters.Clear()
-                            commandСount.Parameters.AddWithValue("@year1", codeYear)
-                            commandСount.Parameters.AddWithValue("@sub1", codeSub)
-                            commandСount.Parameters.AddWithValue("@auk1", aukName_Mn)
-                            commandСount.Parameters.AddWithValue("@year2", codeYear)
-                            commandСount.Parameters.AddWithValue("@sub2", codeSub)
-                            commandСount.Parameters.AddWithValue("@les2", strLesCh)
-                            commandСount.Parameters.AddWithValue("@auk2", dtview.Rows(fld).Cells(5).Value.ToString)
-                            If commandСount.ExecuteScalar = 0 Then
+                            cmd.CommandText = $"SELECT * FROM (SELECT КодЛесничества, Лот_Номер FROM Лоты WHERE Год=? AND КодСубъектаРФ=? AND КодЛесничестваАук='00' AND Аукцион_Дата={dateConvert(dtAuk_Mn)} AND Аукцион_Номер=?)  AS Tbl_Mn INNER JOIN (SELECT КодЛесничества, Лот_Номер FROM Лоты WHERE Год=? AND КодСубъектаРФ=? AND КодЛесничестваАук=? AND Аукцион_Дата={dateConvert(dtview.Rows(idxRow).Cells(4).Value.ToString)} AND Аукцион_Номер=?)  AS Tbl_In ON (Tbl_Mn.Лот_Номер = Tbl_In.Лот_Номер);"
+                            cmd.Parameters.Clear()
+                            cmd.Parameters.AddWithValue("@year1", codeYear)
+                            cmd.Parameters.AddWithValue("@sub1", codeSub)
+                            cmd.Parameters.AddWithValue("@auk1", aukName_Mn)
+                            cmd.Parameters.AddWithValue("@year2", codeYear)
+                            cmd.Parameters.AddWithValue("@sub2", codeSub)
+                            cmd.Parameters.AddWithValue("@les2", strLesCh)
+                            cmd.Parameters.AddWithValue("@auk2", dtview.Rows(idxRow).Cells(5).Value.ToString)
+                            If cmd.ExecuteScalar = 0 Then
                                 ' A second check compares forest and lot-number pairs between the
                                 ' central auction and the checked one. Only when none match are
                                 ' the lots moved.
-                                commandСount.CommandText = $"SELECT Count(LtMn.КодЛесничества) AS Cnt FROM (SELECT КодЛесничества, Лот_Номер FROM Лоты WHERE Аукцион_Номер=? AND КодЛесничестваАук=? AND Аукцион_Дата={dateConvert(dtAuk_Mn)})  AS LtMn INNER JOIN ( SELECT КодЛесничества, Лот_Номер FROM Лоты WHERE Аукцион_Номер=? AND КодЛесничестваАук=? AND Аукцион_Дата={dateConvert(dtview.Rows(fld).Cells(4).Value.ToString)})  AS LtCh ON (LtMn.КодЛесничества = LtCh.КодЛесничества) AND (LtMn.Лот_Номер = LtCh.Лот_Номер);"
-                                commandСount.Parameters.Clear()
-                                commandСount.Parameters.AddWithValue("@auk1", aukName_Mn)
-                                commandСount.Parameters.AddWithValue("@les1", strLes)
-                                commandСount.Parameters.AddWithValue("@auk2", dtview.Rows(fld).Cells(5).Value.ToString)
-                                commandСount.Parameters.AddWithValue("@les2", dtview.Rows(fld).Cells(2).Value.ToString)
-                                If commandСount.ExecuteScalar = 0 Then
+                                cmd.CommandText = $"SELECT Count(LtMn.КодЛесничества) AS Cnt FROM (SELECT КодЛесничества, Лот_Номер FROM Лоты WHERE Аукцион_Номер=? AND КодЛесничестваАук=? AND Аукцион_Дата={dateConvert(dtAuk_Mn)})  AS LtMn INNER JOIN ( SELECT КодЛесничества, Лот_Номер FROM Лоты WHERE Аукцион_Номер=? AND КодЛесничестваАук=? AND Аукцион_Дата={dateConvert(dtview.Rows(idxRow).Cells(4).Value.ToString)})  AS LtCh ON (LtMn.КодЛесничества = LtCh.КодЛесничества) AND (LtMn.Лот_Номер = LtCh.Лот_Номер);"
+                                cmd.Parameters.Clear()
+                                cmd.Parameters.AddWithValue("@auk1", aukName_Mn)
+                                cmd.Parameters.AddWithValue("@les1", strLes)
+                                cmd.Parameters.AddWithValue("@auk2", dtview.Rows(idxRow).Cells(5).Value.ToString)
+                                cmd.Parameters.AddWithValue("@les2", dtview.Rows(idxRow).Cells(2).Value.ToString)
+                                If cmd.ExecuteScalar = 0 Then
                                     ' Reassigns the checked forest's lots to forest "00" under the
                                     ' central number. The source auction row is deleted
                                     ' afterwards. There is no transaction, so lots moved before a
                                     ' failure stay moved.
-                                    commandСount.CommandText = $"UPDATE Лоты SET КодЛесничестваАук='00', Аукцион_Дата={dateConvert(dtAuk_Mn)}, Аукцион_Номер=? WHERE КодЛесничестваАук=? AND Аукцион_Дата={dateConvert(dtview.Rows(fld).Cells(4).Value.ToString)} AND Аукцион_Номер=?"
-                                    commandСount.Parameters.Clear()
-                                    commandСount.Parameters.AddWithValue("@aukNew", aukName_Mn)
-                                    commandСount.Parameters.AddWithValue("@les", dtview.Rows(fld).Cells(2).Value.ToString)
-                                    commandСount.Parameters.AddWithValue("@auk", dtview.Rows(fld).Cells(5).Value.ToString)
-                                    commandСount.ExecuteNonQuery()
+                                    cmd.CommandText = $"UPDATE Лоты SET КодЛесничестваАук='00', Аукцион_Дата={dateConvert(dtAuk_Mn)}, Аукцион_Номер=? WHERE КодЛесничестваАук=? AND Аукцион_Дата={dateConvert(dtview.Rows(idxRow).Cells(4).Value.ToString)} AND Аукцион_Номер=?"
+                                    cmd.Parameters.Clear()
+                                    cmd.Parameters.AddWithValue("@aukNew", aukName_Mn)
+                                    cmd.Parameters.AddWithValue("@les", dtview.Rows(idxRow).Cells(2).Value.ToString)
+                                    cmd.Parameters.AddWithValue("@auk", dtview.Rows(idxRow).Cells(5).Value.ToString)
+                                    cmd.ExecuteNonQuery()
                                     'Пробуем удалить выделенный Аукцион
-                                    commandСount.CommandText = $"DELETE FROM Аукционы WHERE КодЛесничества=? AND Аукцион_Дата={dateConvert(dtview.Rows(fld).Cells(4).Value.ToString)} AND Аукцион_Номер=?"
-                                    commandСount.Parameters.Clear()
-                                    commandСount.Parameters.AddWithValue("@les", dtview.Rows(fld).Cells(2).Value.ToString)
-                                    commandСount.Parameters.AddWithValue("@auk", dtview.Rows(fld).Cells(5).Value.ToString)
-                                    commandСount.ExecuteNonQuery()
+                                    cmd.CommandText = $"DELETE FROM Аукционы WHERE КодЛесничества=? AND Аукцион_Дата={dateConvert(dtview.Rows(idxRow).Cells(4).Value.ToString)} AND Аукцион_Номер=?"
+                                    cmd.Parameters.Clear()
+                                    cmd.Parameters.AddWithValue("@les", dtview.Rows(idxRow).Cells(2).Value.ToString)
+                                    cmd.Parameters.AddWithValue("@auk", dtview.Rows(idxRow).Cells(5).Value.ToString)
+                                    cmd.ExecuteNonQuery()
                                 Else
                                     ' The conflict message is added only once, however many
                                     ' auctions conflict. Conflicting auctions stay unchanged while
                                     ' the others are merged.
                                     If Not rslt.Contains("В объединяемых аукционах есть лоты с одинаковыми номерами") Then
-                                        rslt += String.Format("В объединяемых аукционах есть лоты с одинаковыми номерами", dtview.Rows(fld).Cells(5).Value.ToString, Left(dtview.Rows(fld).Cells(4).Value.ToString, 10)) & vbCrLf
+                                        rslt += String.Format("В объединяемых аукционах есть лоты с одинаковыми номерами", dtview.Rows(idxRow).Cells(5).Value.ToString, Left(dtview.Rows(idxRow).Cells(4).Value.ToString, 10)) & vbCrLf
                                     End If
 
                                 End If
                             Else
                                 If Not rslt.Contains("В объединяемых аукционах есть лоты с одинаковыми номерами") Then
-                                    rslt += String.Format("В объединяемых аукционах есть лоты с одинаковыми номерами", dtview.Rows(fld).Cells(5).Value.ToString, Left(dtview.Rows(fld).Cells(4).Value.ToString, 10)) & vbCrLf
+                                    rslt += String.Format("В объединяемых аукционах есть лоты с одинаковыми номерами", dtview.Rows(idxRow).Cells(5).Value.ToString, Left(dtview.Rows(idxRow).Cells(4).Value.ToString, 10)) & vbCrLf
                                 End If
                             End If
                         Next
@@ -1500,10 +1500,10 @@ Module m_Functions
                         ' After merging, the central auction's lot list is rebuilt from its
                         ' distinct lot numbers. Лот_Номер must be a 16-bit integer column, or
                         ' Field(Of Int16) throws.
-                        commandСount.CommandText = $"SELECT Лот_Номер FROM Лоты WHERE Аукцион_Дата={dateConvert(dtview.Rows(indexCh).Cells(4).Value.ToString)} AND Аукцион_Номер=? AND КодЛесничестваАук='{"00"}'"
-                        commandСount.Parameters.Clear()
-                        commandСount.Parameters.AddWithValue("@auk", dtview.Rows(indexCh).Cells(5).Value.ToString)
-                        Dim reader As OleDbDataReader = commandСount.ExecuteReader()
+                        cmd.CommandText = $"SELECT Лот_Номер FROM Лоты WHERE Аукцион_Дата={dateConvert(dtview.Rows(indexCh).Cells(4).Value.ToString)} AND Аукцион_Номер=? AND КодЛесничестваАук='{"00"}'"
+                        cmd.Parameters.Clear()
+                        cmd.Parameters.AddWithValue("@auk", dtview.Rows(indexCh).Cells(5).Value.ToString)
+                        Dim reader As OleDbDataReader = cmd.ExecuteReader()
 
 
                         dt.Load(reader)
@@ -1513,12 +1513,12 @@ Module m_Functions
                         lstLots = ListToString(lst_)
 
 
-                        commandСount.CommandText = $"UPDATE Аукционы SET ПереченьЛотов = ? WHERE КодЛесничества=? AND Аукцион_Дата={convertDate(dtAuk_Mn)} AND Аукцион_Номер=?"
-                        commandСount.Parameters.Clear()
-                        commandСount.Parameters.AddWithValue("@lots", lstLots)
-                        commandСount.Parameters.AddWithValue("@les", strLes)
-                        commandСount.Parameters.AddWithValue("@auk", aukName_Mn)
-                        commandСount.ExecuteNonQuery()
+                        cmd.CommandText = $"UPDATE Аукционы SET ПереченьЛотов = ? WHERE КодЛесничества=? AND Аукцион_Дата={convertDate(dtAuk_Mn)} AND Аукцион_Номер=?"
+                        cmd.Parameters.Clear()
+                        cmd.Parameters.AddWithValue("@lots", lstLots)
+                        cmd.Parameters.AddWithValue("@les", strLes)
+                        cmd.Parameters.AddWithValue("@auk", aukName_Mn)
+                        cmd.ExecuteNonQuery()
 
                     End Using
                 End If
