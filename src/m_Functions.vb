@@ -97,9 +97,6 @@ Module m_Functions
                 Using dAd As New OleDbDataAdapter(sql, cn)
                     Dim dt As New DataTable("Коэффициенты")
                     dAd.Fill(dt)
-                    ' With no coefficient row for the settings year, ratio1 and ratio2 keep their
-                    ' old values. A value that does not parse sets them to 0. Errors are
-                    ' swallowed.
                     If dt.Rows.Count = 0 Then Exit Sub
                     Decimal.TryParse(dt.Rows(0)(0).ToString, ratio1)
                     Decimal.TryParse(dt.Rows(0)(1).ToString, ratio2)
@@ -151,8 +148,6 @@ Module m_Functions
             cb.DataSource = dv
             cb.DisplayMember = "НаименованиеЛесничества"
             cb.ValueMember = "КодЛесничества"
-            ' Setting SelectedIndex to 0 throws when the filtered list is empty. The catch then
-            ' shows the message box.
             cb.SelectedIndex = 0
             cb = Nothing
 
@@ -225,7 +220,6 @@ Module m_Functions
             dv.RowFilter = "" 'обнуляем фильтр во вьюхе 
             cb.DisplayMember = "Год"
             cb.ValueMember = "Год"
-            ' Год is compared as text. Any error here is ignored without a message.
             If Not codeYear = "" Then dv.RowFilter = "Год='" & codeYear & "'" 'накладываем фильтр на DataView()       
             cb.DataSource = dv  ' заполняем комбобокс отфильтрованным источником данных 
             cb.SelectedIndex = 0
@@ -292,8 +286,6 @@ Module m_Functions
                 End Using
             End If
         End If
-        ' This runs even when nothing was inserted. The data forms are enabled only when both
-        ' period and year are known.
         m_ДоступнФормы(param, codePeriod <> "" And codeYear <> "") 'При сохранении входных параметров делаем доступными
     End Sub
     Public Sub ИзменитьПериод(codeYear_ As String, codePeriod_ As String, Optional mode As Boolean = True)
@@ -405,8 +397,6 @@ Module m_Functions
                     comand.ExecuteNonQuery()
                 Next
             Catch ex As Exception
-                ' Stops at the first failing delete. Tables already cleared stay empty because
-                ' there is no transaction. Returns "" on success.
                 Return ex.Message
             Finally
                 cn.Close()
@@ -633,8 +623,6 @@ Module m_Functions
                 End Try
             End Using
 
-            ' ds is not reloaded here. The in-memory dictionary tables keep their old rows until
-            ' m_ВзятьСловари runs again.
             MsgBox("Работа завершена.", MsgBoxStyle.Information, "Обновление словарей")
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Загрузка словарей")
@@ -713,7 +701,7 @@ Module m_Functions
     End Function
 
     ''' <summary>
-    ''' Обновление списков в ToolsTrip СубЛЕСН
+    ''' Обновление списков в ToolStrip СубЛЕСН
     ''' </summary>
     Public Sub m_ОбновлениеСписковСубЛеснTool(ByRef cmb As ToolStripComboBox, ByVal frm As String)
 
@@ -732,9 +720,6 @@ Module m_Functions
             End If
             If codeLes = "00" Or codeLes = "" Then st &= " OR КодСубъектаРФ='00' OR КодСубъектаРФ='99'"
 
-            ' The DefaultView is not copied here. The filter stays on the shared view and affects
-            ' every control bound to it. Rows with subject "00" or "99" are added only when no
-            ' specific forest is set.
             dv.RowFilter = st
             dv.Sort = "НаименованиеЛесничества"
             cb.DataSource = dv
@@ -864,9 +849,7 @@ Module m_Functions
                     res = "Вы пытаетесь загрузить базу из самой в себя"
                     Exit Sub
                 End If
-                ' On success the check fills cdLesn_param with the file's forest code and
-                ' version_Imp with its version, and it may set errbyCD. An empty result means the
-                ' file passed.
+                ' Пустой результат - файл прошёл проверку; errbyCD = True - файл другого субъекта.
                 res = ПроверкаНа13ОИП(file_, codeSub, cdLesn_param, version_Imp, errbyCD)
 
                 If Not res.Length > 0 Then   'ошибок нет, то начинаем добавлять
@@ -1079,8 +1062,6 @@ Module m_Functions
             End Using
 
         Catch ex As Exception
-            ' Any exception, including an unreadable or locked file, becomes this one message,
-            ' with the path appended directly after the text.
             Return "Ошибка при проверке БД" & pathBD
         End Try
     End Function
@@ -1209,8 +1190,7 @@ Module m_Functions
                     WriterTXT(file_ОшибокКонтроля, " ", False)
                     If dt_Контроль.Rows.Count > 0 Then
 
-                        ' nameSub is set here from the subject combo text. m_ЗаполнитьКонтроль_аук
-                        ' writes nameSub without setting it.
+                        ' Наименование субъекта для заголовка отчёта
                         nameSub = L_program.Кавычки(frmГлавная.cmbox_Субъект.Text)
                         WriterTXT(file_ОшибокКонтроля, nameSub + "".PadLeft(3, " ") & "Дата проверки: " & Now.ToShortTimeString & "".PadLeft(12, " ") & "Всего ошибок: " & dt_Контроль.Rows.Count.ToString(), True)
                         WriterTXT(file_ОшибокКонтроля, "", True)
@@ -1321,8 +1301,6 @@ Module m_Functions
                     WriterTXT(file_ОшибокКонтроля, " ", False)
                     If dt_Контроль.Rows.Count > 0 Then
 
-                        ' nameSub holds whatever m_ЗаполнитьКонтроль or other code last stored in
-                        ' it.
                         WriterTXT(file_ОшибокКонтроля, nameSub + "".PadLeft(3, " ") & "Дата проверки: " & Now.ToShortTimeString & "".PadLeft(12, " ") & "Всего ошибок: " & dt_Контроль.Rows.Count.ToString(), True)
                         WriterTXT(file_ОшибокКонтроля, "", True)
                         Dim textErr As String = ""
@@ -1378,10 +1356,9 @@ Module m_Functions
     End Function
 
     ''' <summary>
-    ''' Объединяет в выборке аукционов все, что отмечены aukCh, а также проверяет на повтор лотов
+    ''' Объединяет в выборке аукционов все, что отмечены в колонке nameColumnCheck, а также проверяет на повтор лотов
     ''' </summary>
     ''' <param name="dtview">DataGridView</param>
-    ''' <remarks>В нашем проэкте для универсальности передаем фильр грида и имя поля Чек-бокс выделяющее объед-ые Аукционы </remarks>
     Public Function m_ОбъединениеАукционов(ByVal dtview As DataGridView) As String
 
         Dim rslt As String = ""
@@ -1545,7 +1522,6 @@ Module m_Functions
             Dim lst_ As New List(Of String)
             Dim nmStart As String = ""
             For i As Integer = 0 To lst.Count - 1
-                ' The +1 is computed as Integer, so a value of 32767 does not overflow.
                 If i <> lst.Count - 1 AndAlso lst(i) + 1 = lst(i + 1) Then 'Если это не последняя запись и след запись следующая по номеру то идем далей до первой не соотв условию
                     If nmStart = "" Then
                         nmStart = lst(i)

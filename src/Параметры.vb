@@ -7,26 +7,17 @@ Module Параметры
     Public Version As String = "1.2.1"
     Public VersionBD As String = "1.0"
 
-    ''' <summary>
-    ''' Module fields initialise in declaration order, so MO must stay above the values built from
-    ''' it: "МО" gives code "72", any other value gives "73".
-    ''' </summary>
+    ' Код базы: "72" - версия МО, "73" - версия ЛП (MO объявлена выше - поля инициализируются по порядку)
     Public appCodeBD As String = IIf(MO = "МО", "72", "73")
 
 
     Public ratio1 As Decimal = 0 '13/02/23: +S_Сравнение_Площадь, S_Итог_Площадь
     Public ratio2 As Decimal = 0 '13/02/23: +S_Сравнение_Объем, S_Итог_Объем
 
-    ''' <summary>
-    ''' With MO "МО" and VersionBD "1.0" the file name is "БД_18_ГЛР_МО_1.0.mdb", and strBD looks
-    ''' for it next to the executable.
-    ''' </summary>
+    ' Имя файла БД и полный путь к нему (рядом с программой)
     Public nameBD As String = String.Format("БД_18_ГЛР_" & MO & "_{0}.mdb", VersionBD)
     Public strBD As String = Application.StartupPath & "\" & nameBD
-    ''' <summary>
-    ''' Data Source holds a {0} placeholder, which must be filled through String.Format (e.g. with
-    ''' strBD) before a connection is opened.
-    ''' </summary>
+    ' {0} - путь к файлу БД, подставляется через String.Format
     Public strConnBD As String = "Provider=Microsoft.Jet.OLEDB.4.0;" & _
                                  "Data Source='{0}';" & _
                                  "Jet OLEDB:Database Password=<DB_PASSWORD>;Persist Security Info=False;"
@@ -55,9 +46,6 @@ Module Параметры
     Public myWB = New Object
     Public myWS = New Object
 
-    ''' <summary>
-    ''' The caption is built once at startup, so a later change to Version does not reach it.
-    ''' </summary>
     Public strНадписьОбОрганизации As String = "© ФГБУ «Brinevik», 2023 (версия " & Version & ") " & vbCrLf &
         "Информационная поддержка (000) 555 01 23 доб. (00) 000"
 
