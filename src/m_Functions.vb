@@ -24,9 +24,8 @@ Module m_Functions
         Try
 
             Using cn As New OleDbConnection(String.Format(strConnBD, strBD))
-                Dim strQuery As String = query_GetSet
                 cn.Open()
-                Dim cmd As New OleDbCommand(strQuery, cn)
+                Dim cmd As New OleDbCommand(query_GetSet, cn)
                 Dim dr As OleDbDataReader = cmd.ExecuteReader()
                 If dr.HasRows Then
                     dr.Read()
@@ -490,14 +489,12 @@ Module m_Functions
     ''' </summary>
     ''' <returns>False - если ошибка</returns>
     Public Function m_УдалитьДогСПустымId_LP() As Boolean
-        Dim RowsCount As Integer = 0
         Dim sqlText As String = "DELETE FROM Договоры As Dog WHERE Dog.Id_LP Is Null;"
         Try
             Using cn As New OleDbConnection(String.Format(strConnBD, strBD))
                 cn.Open()
                 Using cmd As New OleDbCommand(sqlText, cn)
-                    ' The number of deleted rows is not passed back to the caller.
-                    RowsCount = cmd.ExecuteNonQuery()
+                    cmd.ExecuteNonQuery()
                     cmd.Dispose()
                 End Using
             End Using
@@ -521,7 +518,6 @@ Module m_Functions
 
         ' Loads both dictionaries from one .xls file chosen by the user. The dictionary key is the
         ' GetColumns number, and the value is both the target table and the sheet name.
-        Dim oAdapt As New OleDbDataAdapter()
         Dim str As String = ""
         Dim cols As String
 
@@ -585,7 +581,6 @@ Module m_Functions
                                 cmd.Parameters.AddWithValue("@p" & i, IIf(dtSheet.Columns(i).ColumnName.ToString.Contains("Дата") And row(i).ToString = "", DBNull.Value, row(i).ToString))
                             Next
 
-                            Dim command As String = $"INSERT INTO {sTable} ({cols}) VALUES ({str.Substring(1)})"
                             cmd.CommandText = String.Format("INSERT INTO {0} ({1}) VALUES ({2})", sTable, cols, str.Substring(1))
                             cmd.ExecuteNonQuery()
                             ' The command is reused for every row, so its parameters must be
@@ -659,11 +654,9 @@ Module m_Functions
         Using cn As New OleDbConnection(String.Format(strConnBD, strBD))
             cn.Open()
             Dim cmd As New OleDbCommand
-            Dim Sql As String
             cmd.Connection = cn
             For idx As Integer = 0 To lstTable.Count - 1
-                Sql = "DELETE FROM  " & lstTable.Item(idx)
-                cmd.CommandText = Sql
+                cmd.CommandText = "DELETE FROM  " & lstTable.Item(idx)
                 cmd.ExecuteNonQuery()
             Next
 
@@ -792,28 +785,19 @@ Module m_Functions
     End Function
 
     Public Sub Импорт(ByRef frmImp As frmИмпорт, ByVal codeSub As String, ByVal codeLesn As String, ByRef lstbox_Files As ListBox)
-        Dim CheсkAdd As Boolean = False 'True - добавляет в табл при совпадении код субъекта, False - очищает табл и вставляет последние записи
-
         Dim res As String = "" 'Переменная результата выполнения дейсращий с БД
-
-        Dim financial_ As Integer = 0 'При загрузке не 18 ГЛР
 
         Dim countTbl As Integer = 0
         Dim countTbl_ As Integer = 0 ' Сколько таблиц в БД для попадания дать инф-ю на форму
         Dim cntLoadtbl As Integer = 0 ' №3 Сколько таблиц было загружено из этого файла, то есть выполнено команд Sql на добавление
-        Dim step_NameTb As New Dictionary(Of String, String) ' №1 словарь таблиц, созданных в ГЛРешениe 
 
         Dim sql As String = ""
-        Dim nameTable As String = ""
 
         Dim lstTbl As List(Of String) = New List(Of String) From {"Данные_18ГЛР_1_ПлощадьЛесн", "Данные_18ГЛР_2_ОбъектыЛУ", "Данные_18ГЛР_3_ПлощадьЛУ"}
-        Dim str As String                ' №2
         Dim version_Imp As String = ""
 
-        Dim dt As New DataSet
         Dim cdLesn_param As String = ""
         Dim cdLesIn As String = codeLes
-        Dim nullCnt As Integer = 0
         Dim errbyCD As Boolean = False
         Dim notCatch_ As Boolean = False
         Dim idxFile As Integer
@@ -821,7 +805,7 @@ Module m_Functions
             ' Truncates the load protocol at the start of each run. All later writes append to it.
             WriterTXT(fileProtocol, "", False) 'Очищаем файл
             ' Only files ending in ".mdb" or ".dat" are taken, in any case, as in the form's list.
-            Dim files As List(Of String) = System.IO.Directory.EnumerateFiles(Application.StartupPath & "\Загрузка").Select(Function([file]) [file]).Where(Function([file] As String) [file].ToString().ToLower().EndsWith(".mdb") Or [file].ToString().ToLower().EndsWith(".dat")).ToList()
+            Dim files As List(Of String) = System.IO.Directory.EnumerateFiles(Application.StartupPath & "\Загрузка").Where(Function([file] As String) [file].ToLower().EndsWith(".mdb") Or [file].ToLower().EndsWith(".dat")).ToList()
 
             If files.Count = 0 Then
                 res = "В папке Загрузка нет данных для импорта."
@@ -1152,8 +1136,6 @@ Module m_Functions
         Dim dt_Контроль As System.Data.DataTable
 
         Dim cntRows As Integer = 0
-        Dim cntUpdated As Integer = 0
-        Dim subName As String = ""
         Dim lesName As String = ""
         Using cn As New OleDbConnection(String.Format(strConnBD, strBD))
             cn.Open()
@@ -1172,7 +1154,7 @@ Module m_Functions
 
                 For Each sqlt As String In listSel
                     cmdSel.CommandText = IIf(sqlt.Contains("DELETE"), "", SqlText) + sqlt
-                    cntUpdated = cmdSel.ExecuteNonQuery()
+                    cmdSel.ExecuteNonQuery()
                 Next
                 ' The report is read back through m_ВзятьКонтроль. Besides the stored columns, it
                 ' must supply НаименованиеЛесничества and ТекстОшибки, which are used below.
@@ -1266,7 +1248,6 @@ Module m_Functions
         Dim dt_Контроль As System.Data.DataTable
 
         Dim cntRows As Integer = 0
-        Dim cntUpdated As Integer = 0
         Dim aukName As String = ""
         Dim lesName As String = ""
         Using cn As New OleDbConnection(String.Format(strConnBD, strBD))
@@ -1285,7 +1266,7 @@ Module m_Functions
 
                 For Each sqlt As String In listSel
                     cmdSel.CommandText = IIf(sqlt.Contains("DELETE"), "", SqlText) + sqlt
-                    cntUpdated = cmdSel.ExecuteNonQuery()
+                    cmdSel.ExecuteNonQuery()
 
                 Next
 
@@ -1461,13 +1442,13 @@ Module m_Functions
                                     ' auctions conflict. Conflicting auctions stay unchanged while
                                     ' the others are merged.
                                     If Not rslt.Contains("В объединяемых аукционах есть лоты с одинаковыми номерами") Then
-                                        rslt += String.Format("В объединяемых аукционах есть лоты с одинаковыми номерами", dtview.Rows(idxRow).Cells(5).Value.ToString, Left(dtview.Rows(idxRow).Cells(4).Value.ToString, 10)) & vbCrLf
+                                        rslt += "В объединяемых аукционах есть лоты с одинаковыми номерами" & vbCrLf
                                     End If
 
                                 End If
                             Else
                                 If Not rslt.Contains("В объединяемых аукционах есть лоты с одинаковыми номерами") Then
-                                    rslt += String.Format("В объединяемых аукционах есть лоты с одинаковыми номерами", dtview.Rows(idxRow).Cells(5).Value.ToString, Left(dtview.Rows(idxRow).Cells(4).Value.ToString, 10)) & vbCrLf
+                                    rslt += "В объединяемых аукционах есть лоты с одинаковыми номерами" & vbCrLf
                                 End If
                             End If
                         Next
@@ -1477,7 +1458,7 @@ Module m_Functions
                         ' After merging, the central auction's lot list is rebuilt from its
                         ' distinct lot numbers. Лот_Номер must be a 16-bit integer column, or
                         ' Field(Of Int16) throws.
-                        cmd.CommandText = $"SELECT Лот_Номер FROM Лоты WHERE Аукцион_Дата={dateConvert(dtview.Rows(indexCh).Cells(4).Value.ToString)} AND Аукцион_Номер=? AND КодЛесничестваАук='{"00"}'"
+                        cmd.CommandText = $"SELECT Лот_Номер FROM Лоты WHERE Аукцион_Дата={dateConvert(dtview.Rows(indexCh).Cells(4).Value.ToString)} AND Аукцион_Номер=? AND КодЛесничестваАук='00'"
                         cmd.Parameters.Clear()
                         cmd.Parameters.AddWithValue("@auk", dtview.Rows(indexCh).Cells(5).Value.ToString)
                         Dim reader As OleDbDataReader = cmd.ExecuteReader()
