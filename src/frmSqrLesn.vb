@@ -76,10 +76,6 @@ Public Class frmSqrLesn
 
     End Function
 
-    Private Sub btn_Закрыть_Click(sender As Object, e As EventArgs)
-        Me.Close()
-    End Sub
-
 #Region "ffff"
 
     Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click

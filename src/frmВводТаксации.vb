@@ -29,8 +29,6 @@ Public Class frmВводТаксации
     Public parent_ As New frmЛоты
     'Режим формы
     Public mode_ As String = ""
-    'Определить операцию
-    Private modeLoading As Boolean = True
     Public Price1_ As Decimal = 0
     Public Price2_ As Decimal = 0
     Public Price3_ As Decimal = 0

@@ -163,17 +163,4 @@ Partial Public Class frmОбъектЛУ
     End Try
   End Function
 
-
-  Private Sub txtbox_Dat_1_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
-    If sender.Text <> "" AndAlso Asc(e.KeyChar) = 44 Then
-      'Когда запятая
-    ElseIf Asc(e.KeyChar) <> 13 AndAlso Asc(e.KeyChar) <> 8 AndAlso Not IsNumeric(e.KeyChar) Then
-      e.Handled = True
-    End If
-    If Len(sender.Text) >= 4 And e.KeyChar <> "{DEL}" And (Len(sender.Text) >= 4 And e.KeyChar <> vbBack) Then
-      e.Handled = True
-      'только Enter срабатывает
-    End If
-
-  End Sub
 End Class
