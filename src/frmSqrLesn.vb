@@ -51,15 +51,13 @@ Public Class frmSqrLesn
                     "FROM Данные_18ГЛР_1_ПлощадьЛесн " &
                     "WHERE (((Данные_18ГЛР_1_ПлощадьЛесн.КодСубъектаРФ)=?) AND " &
                             "((Данные_18ГЛР_1_ПлощадьЛесн.КодЛесничества)=?));"
-        Dim oleCmd As New OleDbCommand
 
         Using cnB As New OleDbConnection(String.Format(strConnBD, strBD))
 
             cnB.Open()
-            oleCmd.Connection = cnB
 
             Using adapter As New OleDbDataAdapter(sqlSelect, cnB)
-                adapter.SelectCommand.Parameters.AddWithValue("КодСубъектаРФ", Convert.ToString(codeSub))
+                adapter.SelectCommand.Parameters.AddWithValue("КодСубъектаРФ", codeSub)
                 adapter.SelectCommand.Parameters.AddWithValue("КодЛесничества", Convert.ToString(Me.cmb_Лесничество.SelectedValue()))
                 Dim dt As New DataTable("ПлощадьЛесничества")
                 adapter.Fill(dt)
@@ -96,7 +94,6 @@ Public Class frmSqrLesn
             e.Handled = True
         End If
         'And only one decimal
-        Dim txtBox As String = sender.Text
         Dim flo As Decimal = 0
         If (sender.Text <> "") AndAlso IsNumeric(sender.Text) Then
             flo = CDec(sender.Text) - Int(CDec(sender.Text))
@@ -142,7 +139,7 @@ Public Class frmSqrLesn
                 oleCmd.Transaction = cmd
                 ' Both SQL texts have exactly two ? marks, subject then district, so these must be
                 ' added in this order.
-                oleCmd.Parameters.AddWithValue("КодСубъектаРФ", Convert.ToString(codeSub))
+                oleCmd.Parameters.AddWithValue("КодСубъектаРФ", codeSub)
                 oleCmd.Parameters.AddWithValue("КодЛесничества", Convert.ToString(Me.cmb_Лесничество.SelectedValue))
                 Try
                     oleCmd.CommandText = sqlSelect
@@ -207,7 +204,7 @@ Public Class frmSqrLesn
                 SqrS1 = 0
                 SqrS2 = 0
 
-                oleCmd.Parameters.AddWithValue("КодСубъектаРФ", Convert.ToString(Параметры.codeSub))
+                oleCmd.Parameters.AddWithValue("КодСубъектаРФ", Параметры.codeSub)
                 oleCmd.Parameters.AddWithValue("КодЛесничества", Лесничество)
                 oleCmd.CommandText = sqlCount
                 Dim cntRec As Integer = oleCmd.ExecuteScalar

@@ -97,12 +97,9 @@ Public Class frmВводТаксации
     Private Function n_Данные() As String
         Dim strQuery As String = "WHERE КодСубъектаРФ=? AND КодЛесничества=? AND ЛеснойУчасток=?  "
         Dim SQL As String = "SELECT DS.[1_Разряд], DS.[2_Разряд], DS.[3_Разряд], DS.Глаз, DS.ГлазИзм, DS.[1_Дешиф], DS.[2_Дешиф], DS.[3_Дешиф], DS.Актуализация FROM Данные_18ГЛР_3_ПлощадьЛУ AS DS " & strQuery
-        Dim cmd As New OleDbCommand
         Using cn As New OleDbConnection(String.Format(strConnBD, strBD))
             Try
                 cn.Open()
-                cmd.Connection = cn
-                Dim query = String.Format(SQL, CodeSub, cmb_Лесничество.SelectedValue, txt_LesUc.Text.ToString)
                 Price_g_ = 0
                 Price_gi_ = 0
                 Price_act_ = 0
@@ -112,7 +109,7 @@ Public Class frmВводТаксации
                 Price_dk_ = 0
 
 
-                Using da As New OleDbDataAdapter(query, cn)
+                Using da As New OleDbDataAdapter(SQL, cn)
                     n_ДобавитьПараметры(da.SelectCommand)
                     Dim ds As New DataTable("ПлощадьЛесничества")
                     da.Fill(ds)
@@ -266,7 +263,7 @@ Public Class frmВводТаксации
                 If ds.Tables.Contains("Площадь") Then
                     ds.Tables.Remove("Площадь")
                 End If
-                Using da As New OleDbDataAdapter(String.Format(SQL, CodeSub, cmb_Лесничество.SelectedValue, txt_LesUc.Text), cn)
+                Using da As New OleDbDataAdapter(SQL, cn)
                     n_ДобавитьПараметры(da.SelectCommand)
                     da.Fill(dtsr)
 
@@ -342,7 +339,7 @@ Public Class frmВводТаксации
                     Decimal.TryParse(txt_Desh_kosmo.Text.ToString, Price_dk_)
 
                     n_ДобавитьПараметры(cmd)
-                    cmd.CommandText = String.Format(Check, CodeSub, cmb_Лесничество.SelectedValue, txt_LesUc.Text)
+                    cmd.CommandText = Check
                     ' One row is kept per subject/forestry/plot key. An existing row is updated
                     ' and a missing one inserted, and the check and the write share one
                     ' transaction.
@@ -388,7 +385,6 @@ Public Class frmВводТаксации
         If (Asc(e.KeyChar) <> 44) AndAlso (Asc(e.KeyChar) <> 13) AndAlso (Asc(e.KeyChar) <> 8) AndAlso Not IsNumeric(e.KeyChar) Then
             e.Handled = True
         End If
-        Dim y As String = sender.Text
         Dim x As Decimal = 0
         ' KeyPress fires before the key reaches the box, so this measures the text as it was
         ' before the key. For example, "12,345" still accepts a fourth decimal.

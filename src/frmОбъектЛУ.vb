@@ -38,10 +38,10 @@ Partial Public Class frmОбъектЛУ
       ' IIf evaluates both branches, so CInt(Параметры.codeYear) runs even when it equals the
       ' current year, and a non-numeric value lands in the Catch. For any other reporting year the
       ' cap is 31 December of that year; otherwise it is the current moment.
-      datepicker_1.MaxDate = IIf(Параметры.codeYear <> Year(Now).ToString, CDate(New Date(CInt(Параметры.codeYear), 12, 31)), Now)
+      datepicker_1.MaxDate = IIf(Параметры.codeYear <> Year(Now).ToString, New Date(CInt(Параметры.codeYear), 12, 31), Now)
       ''
       datepicker_2.MinDate = New Date(1950, 12, 1)
-      datepicker_2.MaxDate = IIf(Параметры.codeYear <> Year(Now).ToString, CDate(New Date(CInt(Параметры.codeYear), 12, 31)), Now)
+      datepicker_2.MaxDate = IIf(Параметры.codeYear <> Year(Now).ToString, New Date(CInt(Параметры.codeYear), 12, 31), Now)
 
       ''вставка значений при редактировании
       If modeЛУ_ = "edit" Then
