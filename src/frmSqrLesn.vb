@@ -74,7 +74,7 @@ Public Class frmSqrLesn
 
     End Function
 
-#Region "ffff"
+#Region "Ввод и сохранение площадей"
 
     Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
         Me.Close()
@@ -88,7 +88,7 @@ Public Class frmSqrLesn
         frmГлавная.Show()
     End Sub
 
-    Private Sub TextBox1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtbox_Sqr_1.KeyPress, txtbox_Sqr_2.KeyPress
+    Private Sub txtbox_Sqr_1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtbox_Sqr_1.KeyPress, txtbox_Sqr_2.KeyPress
         'Only math characters
         If (Asc(e.KeyChar) <> 44 AndAlso Asc(e.KeyChar) <> 13 AndAlso Asc(e.KeyChar) <> 8 AndAlso Not IsNumeric(e.KeyChar)) Then
             e.Handled = True
@@ -133,10 +133,10 @@ Public Class frmSqrLesn
                 cnB.Open()
                 ' The count and the write share one transaction. Any failure rolls both back and
                 ' returns the message instead of throwing.
-                Dim cmd As OleDbTransaction = cnB.BeginTransaction(System.Data.IsolationLevel.ReadCommitted)
+                Dim tran As OleDbTransaction = cnB.BeginTransaction(System.Data.IsolationLevel.ReadCommitted)
                 Dim oleCmd As New OleDbCommand
                 oleCmd.Connection = cnB
-                oleCmd.Transaction = cmd
+                oleCmd.Transaction = tran
                 ' Both SQL texts have exactly two ? marks, subject then district, so these must be
                 ' added in this order.
                 oleCmd.Parameters.AddWithValue("КодСубъектаРФ", codeSub)
@@ -160,10 +160,10 @@ Public Class frmSqrLesn
                     End If
 
                     oleCmd.ExecuteNonQuery()
-                    cmd.Commit()
+                    tran.Commit()
 
                 Catch ex As Exception
-                    cmd.Rollback()
+                    tran.Rollback()
                     Return "Ошибка при обновлении данных: " & vbCrLf & ex.Message.ToString
                 Finally
                 End Try

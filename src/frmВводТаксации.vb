@@ -15,16 +15,16 @@ Public Class frmВводТаксации
     'Наименование услуги
     Public Sqrl_ As Decimal = 0
     Public Ed_ As String = "За единицу измерения"
-    'Массив цен
-    Public Price_r1_ As Decimal = 0
-    Public Price_r2_ As Decimal = 0
-    Public Price_r3_ As Decimal = 0
-    Public Price_g_ As Decimal = 0
-    Public Price_gi_ As Decimal = 0
-    Public Price_act_ As Decimal = 0
-    Public Price_dg_ As Decimal = 0
-    Public Price_da_ As Decimal = 0
-    Public Price_dk_ As Decimal = 0
+    'Площади по разрядам и методам таксации
+    Public Sqr_r1_ As Decimal = 0
+    Public Sqr_r2_ As Decimal = 0
+    Public Sqr_r3_ As Decimal = 0
+    Public Sqr_g_ As Decimal = 0
+    Public Sqr_gi_ As Decimal = 0
+    Public Sqr_act_ As Decimal = 0
+    Public Sqr_dg_ As Decimal = 0
+    Public Sqr_da_ As Decimal = 0
+    Public Sqr_dk_ As Decimal = 0
     'Данные по процентам
     Public parent_ As New frmЛоты
     'Режим формы
@@ -58,16 +58,16 @@ Public Class frmВводТаксации
             ' Boxes are filled only when a stored row exists. Otherwise they start empty and the
             ' totals read 0.
             If mode_ = "edit" Then
-                txt_Category1.Text = Price_r1_
-                txt_Category2.Text = Price_r2_
-                txt_Category3.Text = Price_r3_
-                txt_Glaz.Text = Price_g_
-                txt_GlazIz.Text = Price_gi_
-                txt_Act.Text = Price_act_
+                txt_Category1.Text = Sqr_r1_
+                txt_Category2.Text = Sqr_r2_
+                txt_Category3.Text = Sqr_r3_
+                txt_Glaz.Text = Sqr_g_
+                txt_GlazIz.Text = Sqr_gi_
+                txt_Act.Text = Sqr_act_
 
-                txt_Desh_glaz.Text = Price_dg_
-                txt_Desh_aero.Text = Price_da_
-                txt_Desh_kosmo.Text = Price_dk_
+                txt_Desh_glaz.Text = Sqr_dg_
+                txt_Desh_aero.Text = Sqr_da_
+                txt_Desh_kosmo.Text = Sqr_dk_
             End If
 
 
@@ -89,7 +89,7 @@ Public Class frmВводТаксации
     ''' the WHERE clauses that use them.
     ''' </summary>
     Private Sub n_ДобавитьПараметры(ByVal cmd As OleDbCommand)
-        cmd.Parameters.AddWithValue("@КодСубъектаРФ", String.Format("{0}", CodeSub))
+        cmd.Parameters.AddWithValue("@КодСубъектаРФ", String.Format("{0}", codeSub))
         cmd.Parameters.AddWithValue("@КодЛесничества", String.Format("{0}", cmb_Лесничество.SelectedValue))
         cmd.Parameters.AddWithValue("@ЛеснойУчасток", String.Format("{0}", txt_LesUc.Text))
     End Sub
@@ -100,20 +100,20 @@ Public Class frmВводТаксации
         Using cn As New OleDbConnection(String.Format(strConnBD, strBD))
             Try
                 cn.Open()
-                Price_g_ = 0
-                Price_gi_ = 0
-                Price_act_ = 0
+                Sqr_g_ = 0
+                Sqr_gi_ = 0
+                Sqr_act_ = 0
 
-                Price_dg_ = 0
-                Price_da_ = 0
-                Price_dk_ = 0
+                Sqr_dg_ = 0
+                Sqr_da_ = 0
+                Sqr_dk_ = 0
 
 
                 Using da As New OleDbDataAdapter(SQL, cn)
                     n_ДобавитьПараметры(da.SelectCommand)
-                    Dim ds As New DataTable("ПлощадьЛесничества")
-                    da.Fill(ds)
-                    If ds.Rows.Count = 0 Then
+                    Dim dt As New DataTable("ПлощадьЛесничества")
+                    da.Fill(dt)
+                    If dt.Rows.Count = 0 Then
                         ' The lookup, not the caller, decides the mode. It drives the field fill
                         ' in Load and the overwrite prompt in m_Save.
                         mode_ = "new"
@@ -121,17 +121,17 @@ Public Class frmВводТаксации
                     End If
                     ' Column order follows the SELECT list. Актуализация is item 8 even though it
                     ' sits between the method columns on the form.
-                    Decimal.TryParse(ds.Rows(0).Item(0).ToString, Price_r1_)
-                    Decimal.TryParse(ds.Rows(0).Item(1).ToString, Price_r2_)
-                    Decimal.TryParse(ds.Rows(0).Item(2).ToString, Price_r3_)
-                    Decimal.TryParse(ds.Rows(0).Item(3).ToString, Price_g_)
-                    Decimal.TryParse(ds.Rows(0).Item(4).ToString, Price_gi_)
+                    Decimal.TryParse(dt.Rows(0).Item(0).ToString, Sqr_r1_)
+                    Decimal.TryParse(dt.Rows(0).Item(1).ToString, Sqr_r2_)
+                    Decimal.TryParse(dt.Rows(0).Item(2).ToString, Sqr_r3_)
+                    Decimal.TryParse(dt.Rows(0).Item(3).ToString, Sqr_g_)
+                    Decimal.TryParse(dt.Rows(0).Item(4).ToString, Sqr_gi_)
 
-                    Decimal.TryParse(ds.Rows(0).Item(5).ToString, Price_dg_)
-                    Decimal.TryParse(ds.Rows(0).Item(6).ToString, Price_da_)
-                    Decimal.TryParse(ds.Rows(0).Item(7).ToString, Price_dk_)
+                    Decimal.TryParse(dt.Rows(0).Item(5).ToString, Sqr_dg_)
+                    Decimal.TryParse(dt.Rows(0).Item(6).ToString, Sqr_da_)
+                    Decimal.TryParse(dt.Rows(0).Item(7).ToString, Sqr_dk_)
 
-                    Decimal.TryParse(ds.Rows(0).Item(8).ToString, Price_act_)
+                    Decimal.TryParse(dt.Rows(0).Item(8).ToString, Sqr_act_)
 
                     mode_ = "edit"
                     Return "edit"
@@ -274,7 +274,7 @@ Public Class frmВводТаксации
 
                 ' Only {3} appears in SQLUpd, so the sum is inlined with a dot and the key is
                 ' bound by parameters.
-                Dim cmd As New OleDbCommand(String.Format(SQLUpd, CodeSub, cmb_Лесничество.SelectedValue, txt_LesUc.Text, Replace(sum_, ",", ".")), cn)
+                Dim cmd As New OleDbCommand(String.Format(SQLUpd, codeSub, cmb_Лесничество.SelectedValue, txt_LesUc.Text, Replace(sum_, ",", ".")), cn)
                 n_ДобавитьПараметры(cmd)
                 cmd.ExecuteNonQuery()
                 cn.Close()
@@ -321,37 +321,37 @@ Public Class frmВводТаксации
                 cmd.Connection = cn
                 cmd.Transaction = tr
                 Try
-                    Price_g_ = 0
-                    Price_gi_ = 0
-                    Price_act_ = 0
-                    Price_dg_ = 0
-                    Price_da_ = 0
-                    Price_dk_ = 0
-                    Decimal.TryParse(txt_Category1.Text.ToString, Price_r1_)
-                    Decimal.TryParse(txt_Category2.Text.ToString, Price_r2_)
-                    Decimal.TryParse(txt_Category3.Text.ToString, Price_r3_)
-                    Decimal.TryParse(txt_Glaz.Text.ToString, Price_g_)
-                    Decimal.TryParse(txt_GlazIz.Text.ToString, Price_gi_)
-                    Decimal.TryParse(txt_Act.Text.ToString, Price_act_)
+                    Sqr_g_ = 0
+                    Sqr_gi_ = 0
+                    Sqr_act_ = 0
+                    Sqr_dg_ = 0
+                    Sqr_da_ = 0
+                    Sqr_dk_ = 0
+                    Decimal.TryParse(txt_Category1.Text.ToString, Sqr_r1_)
+                    Decimal.TryParse(txt_Category2.Text.ToString, Sqr_r2_)
+                    Decimal.TryParse(txt_Category3.Text.ToString, Sqr_r3_)
+                    Decimal.TryParse(txt_Glaz.Text.ToString, Sqr_g_)
+                    Decimal.TryParse(txt_GlazIz.Text.ToString, Sqr_gi_)
+                    Decimal.TryParse(txt_Act.Text.ToString, Sqr_act_)
 
-                    Decimal.TryParse(txt_Desh_glaz.Text.ToString, Price_dg_)
-                    Decimal.TryParse(txt_Desh_aero.Text.ToString, Price_da_)
-                    Decimal.TryParse(txt_Desh_kosmo.Text.ToString, Price_dk_)
+                    Decimal.TryParse(txt_Desh_glaz.Text.ToString, Sqr_dg_)
+                    Decimal.TryParse(txt_Desh_aero.Text.ToString, Sqr_da_)
+                    Decimal.TryParse(txt_Desh_kosmo.Text.ToString, Sqr_dk_)
 
                     n_ДобавитьПараметры(cmd)
                     cmd.CommandText = Check
                     ' One row is kept per subject/forestry/plot key. An existing row is updated
                     ' and a missing one inserted, and the check and the write share one
                     ' transaction.
-                    Dim cheq As Integer = cmd.ExecuteScalar
-                    If cheq > 0 Then
+                    Dim cntRec As Integer = cmd.ExecuteScalar
+                    If cntRec > 0 Then
                         ' The three ? markers take the key from n_ДобавитьПараметры. Format
                         ' arguments 0–2 only fill positions so that {3}–{11} pick the figures.
                         ' Commas are swapped for dots because the decimal text follows the current
                         ' culture, and the SQL literal needs a dot.
-                        cmd.CommandText = String.Format(SQLUpdate, CodeSub, cmb_Лесничество.SelectedValue, txt_LesUc.Text, Replace(Price_r1_, ",", "."), Replace(Price_r2_, ",", "."), Replace(Price_r3_, ",", "."), Replace(Price_g_, ",", "."), Replace(Price_gi_, ",", "."), Replace(Price_dg_, ",", "."), Replace(Price_da_, ",", "."), Replace(Price_dk_, ",", "."), Replace(Price_act_, ",", "."))
+                        cmd.CommandText = String.Format(SQLUpdate, codeSub, cmb_Лесничество.SelectedValue, txt_LesUc.Text, Replace(Sqr_r1_, ",", "."), Replace(Sqr_r2_, ",", "."), Replace(Sqr_r3_, ",", "."), Replace(Sqr_g_, ",", "."), Replace(Sqr_gi_, ",", "."), Replace(Sqr_dg_, ",", "."), Replace(Sqr_da_, ",", "."), Replace(Sqr_dk_, ",", "."), Replace(Sqr_act_, ",", "."))
                     Else
-                        cmd.CommandText = String.Format(SQLInsert, CodeSub, cmb_Лесничество.SelectedValue, txt_LesUc.Text, Replace(Price_r1_, ",", "."), Replace(Price_r2_, ",", "."), Replace(Price_r3_, ",", "."), Replace(Price_g_, ",", "."), Replace(Price_gi_, ",", "."), Replace(Price_dg_, ",", "."), Replace(Price_da_, ",", "."), Replace(Price_dk_, ",", "."), Replace(Price_act_, ",", "."))
+                        cmd.CommandText = String.Format(SQLInsert, codeSub, cmb_Лесничество.SelectedValue, txt_LesUc.Text, Replace(Sqr_r1_, ",", "."), Replace(Sqr_r2_, ",", "."), Replace(Sqr_r3_, ",", "."), Replace(Sqr_g_, ",", "."), Replace(Sqr_gi_, ",", "."), Replace(Sqr_dg_, ",", "."), Replace(Sqr_da_, ",", "."), Replace(Sqr_dk_, ",", "."), Replace(Sqr_act_, ",", "."))
                     End If
                     cmd.ExecuteNonQuery()
                     tr.Commit()
