@@ -7,10 +7,6 @@ Public Class frmSqrLesn
 
     'Режим формы ввода/редактирования: new - создание новой записи, edit - редактирование
     Private modeS_ As String = ""
-    ''' <summary>
-    ''' The load handler overwrites this with the result of n_modeS, so a value set before showing
-    ''' the form does not last.
-    ''' </summary>
     Property modeS() As String
         Get
             Return modeS_
@@ -25,8 +21,7 @@ Public Class frmSqrLesn
             'Обновное поле признака субЛесн - не основное (если null то основное)
             m_ОбновлениеСписковСубЛесн(Me.cmb_Лесничество, "")
 
-            ' Must run after the combo is filled, because the lookup uses its SelectedValue. It
-            ' also loads SqrS1 and SqrS2, which are copied into the boxes just below.
+            ' Режим формы и площади выбранного лесничества
             modeS_ = Me.n_modeS()
             Me.Text = appProject & Version & " - " & IIf(modeS_ = "new", "Ввод площади", "Редактирование площади")
             Me.lblCaption.Text = IIf(modeS_ = "new", "Ввод площади", "Редактирование площади")
@@ -35,7 +30,6 @@ Public Class frmSqrLesn
             Me.txtbox_Sqr_2.Text = SqrS2
 
         Catch ex As Exception
-            ' If loading fails, the form is disposed and control goes back to the main form.
             Me.Dispose()
             MsgBox(ex.Message, MsgBoxStyle.Exclamation, "Ошибка")
             frmГлавная.Show()
@@ -62,9 +56,7 @@ Public Class frmSqrLesn
                 Dim dt As New DataTable("ПлощадьЛесничества")
                 adapter.Fill(dt)
 
-                ' With no row, SqrS1 and SqrS2 keep whatever values they already had.
                 If dt.Rows.Count = 0 Then Return "new"
-                ' TryParse leaves 0 when a stored field is empty or null.
                 Decimal.TryParse(dt.Rows(0).Item(0).ToString, SqrS1)
                 Decimal.TryParse(dt.Rows(0).Item(1).ToString, SqrS2)
                 Return "edit"
@@ -80,9 +72,6 @@ Public Class frmSqrLesn
         Me.Close()
     End Sub
 
-    ''' <summary>
-    ''' Runs on every close, including after a successful save, so the main form always reappears.
-    ''' </summary>
     Private Sub frmSqrLesn_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         frmSqr_ = Nothing
         frmГлавная.Show()
@@ -98,8 +87,7 @@ Public Class frmSqrLesn
         If (sender.Text <> "") AndAlso IsNumeric(sender.Text) Then
             flo = CDec(sender.Text) - Int(CDec(sender.Text))
         End If
-        ' The check is on the fraction's text. For 12,3456 the fraction 0,3456 is 6 characters, so
-        ' after that every key except Backspace is swallowed.
+        ' Не более четырёх знаков после запятой
         If Len(Trim(CStr(flo))) >= 6 And e.KeyChar <> "{DEL}" And (Len(Trim(CStr(flo))) >= 6 And e.KeyChar <> vbBack) Then
             e.Handled = True
         End If
@@ -124,21 +112,17 @@ Public Class frmSqrLesn
         Dim sqlSelect As String = "SELECT Count(*) " &
                                     "FROM Данные_18ГЛР_1_ПлощадьЛесн " & sWhere
         Try
-            ' Empty boxes are rejected before any connection is opened.
             If txtbox_Sqr_1.Text.ToString = "" Or txtbox_Sqr_2.Text.ToString = "" Then
                 Return "Не введена площадь!"
             End If
 
             Using cnB As New OleDbConnection(String.Format(strConnBD, strBD))  'Открываем Соединение
                 cnB.Open()
-                ' The count and the write share one transaction. Any failure rolls both back and
-                ' returns the message instead of throwing.
                 Dim tran As OleDbTransaction = cnB.BeginTransaction(System.Data.IsolationLevel.ReadCommitted)
                 Dim oleCmd As New OleDbCommand
                 oleCmd.Connection = cnB
                 oleCmd.Transaction = tran
-                ' Both SQL texts have exactly two ? marks, subject then district, so these must be
-                ' added in this order.
+                ' Параметры в порядке знаков ?: субъект, лесничество
                 oleCmd.Parameters.AddWithValue("КодСубъектаРФ", codeSub)
                 oleCmd.Parameters.AddWithValue("КодЛесничества", Convert.ToString(Me.cmb_Лесничество.SelectedValue))
                 Try
@@ -146,10 +130,7 @@ Public Class frmSqrLesn
                     Dim cntRec As Integer = oleCmd.ExecuteScalar
 
                     If cntRec > 0 Then
-                        ' Amounts go into the SQL text rather than parameters. They are rounded to
-                        ' 4 places and any comma becomes a dot, so 12,34567 is written as 12.3457.
-                        ' The two codes added above bind by position to the two ? marks that
-                        ' remain in both the UPDATE and the INSERT.
+                        ' Площади с точностью до 4 знаков, разделитель — точка
                         oleCmd.CommandText = String.Format(sqlUpdate,
                                                             Replace(Math.Round(CDec(txtbox_Sqr_1.Text.ToString), 4), ",", "."),
                                                             Replace(Math.Round(CDec(txtbox_Sqr_2.Text.ToString), 4), ",", "."))
@@ -169,7 +150,6 @@ Public Class frmSqrLesn
                 End Try
             End Using
 
-            ' An empty string means success; only then does the Save button close the form.
             Return ""
 
         Catch ex As Exception
@@ -189,8 +169,6 @@ Public Class frmSqrLesn
 
         Dim Лесничество As String = ""
 
-        ' When the item's second column is "00", the code stays empty and the lookup searches for
-        ' an empty district code.
         If Me.cmb_Лесничество.SelectedItem(1).ToString <> "00" Then
             Лесничество = Me.cmb_Лесничество.SelectedItem(1).ToString
         End If
@@ -200,7 +178,6 @@ Public Class frmSqrLesn
             Dim oleCmd As New OleDbCommand
             oleCmd.Connection = cnB
             Try
-                ' Reset first, so a district with no record shows 0 in both boxes.
                 SqrS1 = 0
                 SqrS2 = 0
 
@@ -215,7 +192,6 @@ Public Class frmSqrLesn
 
                     Dim r As OleDbDataReader = oleCmd.ExecuteReader()
                     If r.HasRows Then
-                        ' If several rows match, the last one read wins.
                         While (r.Read())
                             Decimal.TryParse(r(0).ToString, SqrS1)
                             Decimal.TryParse(r(1).ToString, SqrS2)
@@ -240,7 +216,7 @@ Public Class frmSqrLesn
         Dim Sqr_1 As Decimal = 0
         Dim Sqr_2 As Decimal = 0
 
-        ' A non-numeric or zero box counts as 0. For example, 100 and 25,5 give a total of 125,5.
+        ' Общая площадь лесничества — сумма двух площадей
         If IsNumeric(Me.txtbox_Sqr_1.Text.ToString) AndAlso CDec(Me.txtbox_Sqr_1.Text.ToString) <> "0" Then
             Decimal.TryParse(Me.txtbox_Sqr_1.Text.ToString, Sqr_1)
         End If

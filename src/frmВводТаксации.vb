@@ -46,8 +46,7 @@ Public Class frmВводТаксации
 
             'Лесничество
             m_ОбновлениеСписковСубЛесн(cmb_Лесничество, "")
-            ' The forestry list must be filled before SelectedValue is set. The combo is disabled,
-            ' so this value fixes the key for every query.
+            ' Лесничество и лесной участок объекта (на форме не изменяются)
             cmb_Лесничество.SelectedValue = cdLes_
             txt_LesUc.Text = LesUc_
 
@@ -55,8 +54,7 @@ Public Class frmВводТаксации
             'Данные
             Dim strErr As String = n_Данные()
             If strErr <> "new" AndAlso strErr <> "edit" Then Throw New Exception(strErr)
-            ' Boxes are filled only when a stored row exists. Otherwise they start empty and the
-            ' totals read 0.
+            ' Заполнение полей сохранёнными площадями
             If mode_ = "edit" Then
                 txt_Category1.Text = Sqr_r1_
                 txt_Category2.Text = Sqr_r2_
@@ -73,7 +71,6 @@ Public Class frmВводТаксации
 
             txt_Category1.Select()
         Catch ex As Exception
-            ' On a load failure this form is disposed and control returns to the parent.
             Dispose()
             MsgBox(ex.Message, vbExclamation, "Ошибка")
             frmTaxation.Show()
@@ -84,10 +81,7 @@ Public Class frmВводТаксации
 
 #Region "Получение данных"
 
-    ''' <summary>
-    ''' OLE DB binds ? markers by position, not by name. These three must stay in the same order as
-    ''' the WHERE clauses that use them.
-    ''' </summary>
+    ''' <summary>Параметры ключа (субъект, лесничество, лесной участок) в порядке знаков ? в запросе.</summary>
     Private Sub n_ДобавитьПараметры(ByVal cmd As OleDbCommand)
         cmd.Parameters.AddWithValue("@КодСубъектаРФ", String.Format("{0}", codeSub))
         cmd.Parameters.AddWithValue("@КодЛесничества", String.Format("{0}", cmb_Лесничество.SelectedValue))
@@ -114,13 +108,9 @@ Public Class frmВводТаксации
                     Dim dt As New DataTable("ПлощадьЛесничества")
                     da.Fill(dt)
                     If dt.Rows.Count = 0 Then
-                        ' The lookup, not the caller, decides the mode. It drives the field fill
-                        ' in Load and the overwrite prompt in m_Save.
                         mode_ = "new"
                         Return "new"
                     End If
-                    ' Column order follows the SELECT list. Актуализация is item 8 even though it
-                    ' sits between the method columns on the form.
                     Decimal.TryParse(dt.Rows(0).Item(0).ToString, Sqr_r1_)
                     Decimal.TryParse(dt.Rows(0).Item(1).ToString, Sqr_r2_)
                     Decimal.TryParse(dt.Rows(0).Item(2).ToString, Sqr_r3_)
@@ -151,8 +141,6 @@ Public Class frmВводТаксации
         da = 0
         dk = 0
         If IsNumeric(txt_Desh_glaz.Text.ToString) Then
-            ' IsNumeric guards CDec from throwing. A blank, non-numeric or zero box adds 0, so the
-            ' subtotal stays valid while the user is still typing.
             If CDec(txt_Desh_glaz.Text.ToString) <> "0" Then
                 Decimal.TryParse(txt_Desh_glaz.Text.ToString, dg)
             End If
@@ -168,8 +156,7 @@ Public Class frmВводТаксации
             End If
         End If
 
-        ' This decoding subtotal is an input to the method total in txt_Glaz_TextChanged, which
-        ' handles the same three boxes.
+        ' Итого по дешифровочному методу
         txt_Desh.Text = dg + da + dk
 
 
@@ -196,8 +183,6 @@ Public Class frmВводТаксации
                 Decimal.TryParse(txt_Act.Text.ToString, a)
             End If
         End If
-        ' txt_Desh is read here, not recomputed. The method total is only as current as that box
-        ' when this handler runs.
         If IsNumeric(txt_Desh.Text.ToString) Then
             If CDec(txt_Desh.Text.ToString) <> "0" Then
                 Decimal.TryParse(txt_Desh.Text.ToString, d)
@@ -227,7 +212,7 @@ Public Class frmВводТаксации
                 Decimal.TryParse(txt_Category3.Text.ToString, r3)
             End If
         End If
-        ' The category total also becomes the plot's total area shown at the top of the form.
+        ' Итого по разрядам — это и площадь лесного участка
         txt_Category.Text = r1 + r2 + r3
         txt_Sqr_ЛУ.Text = r1 + r2 + r3
     End Sub
@@ -239,8 +224,7 @@ Public Class frmВводТаксации
         If err = "ПередумалПересохранять" Then
             Exit Sub
         ElseIf err = "" Then
-            ' Runs only after m_Save returned "". The total area is then written and the parent's
-            ' table refreshed before closing.
+            ' Обновляем площадь объекта и таблицу объектов
             n_ОбновитьПлощадь()
             frmTaxation.m_ДаннВТаблицу()
             Close()
@@ -251,8 +235,7 @@ Public Class frmВводТаксации
 
 #Region "Обновление данных"
     Public Sub n_ОбновитьПлощадь()
-        ' Площадь is recomputed from the saved category columns rather than from the form, so it
-        ' reflects what was actually committed.
+        ' Площадь объекта — сумма сохранённых площадей по разрядам
         Dim SQL As String = "SELECT [1_Разряд] + [2_Разряд] + [3_Разряд]  as Площадь FROM Данные_18ГЛР_3_ПлощадьЛУ WHERE КодСубъектаРФ=? AND КодЛесничества=? AND ЛеснойУчасток=? "
         Dim strQuery As String = "WHERE КодСубъектаРФ=? AND КодЛесничества=? AND ЛеснойУчасток=?  "
         Dim SQLUpd As String = "UPDATE Данные_18ГЛР_2_ОбъектыЛУ SET [Площадь]={3} " & strQuery
@@ -268,12 +251,8 @@ Public Class frmВводТаксации
                     da.Fill(dtsr)
 
                 End Using
-                ' No rows gives 0. A NULL Площадь makes Field(Of Decimal) throw, which the Catch
-                ' below reports.
                 Dim sum_ As Decimal = dtsr.AsEnumerable.Sum(Function(r) r.Field(Of Decimal)("Площадь"))
 
-                ' Only {3} appears in SQLUpd, so the sum is inlined with a dot and the key is
-                ' bound by parameters.
                 Dim cmd As New OleDbCommand(String.Format(SQLUpd, codeSub, cmb_Лесничество.SelectedValue, txt_LesUc.Text, Replace(sum_, ",", ".")), cn)
                 n_ДобавитьПараметры(cmd)
                 cmd.ExecuteNonQuery()
@@ -300,15 +279,12 @@ Public Class frmВводТаксации
             Dim sq_, sq_tact As Decimal
             Decimal.TryParse(txt_Category.Text.ToString, sq_)
             Decimal.TryParse(txt_Cat_tact.Text.ToString, sq_tact)
-            ' Both sides come from the read-only total boxes, and unparseable text counts as 0.
-            ' Saving is refused unless the two totals are equal.
+            ' Площади по разрядам и по методам должны совпадать
             If sq_ <> sq_tact Then
                 Return "Площади по разрядам и методам должны быть равны!"
             End If
             If mode_ = "edit" Then
                 If MessageBox.Show("Вы уверены, что хотите внести изменения в данные?", "Изменения", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then
-                    ' This sentinel must match the literal checked in btn_Save_Click. A mismatch
-                    ' would show it to the user as an error.
                     Return "ПередумалПересохранять"
                 End If
             End If
@@ -340,15 +316,10 @@ Public Class frmВводТаксации
 
                     n_ДобавитьПараметры(cmd)
                     cmd.CommandText = Check
-                    ' One row is kept per subject/forestry/plot key. An existing row is updated
-                    ' and a missing one inserted, and the check and the write share one
-                    ' transaction.
+                    ' Запись есть — обновляем, нет — добавляем
                     Dim cntRec As Integer = cmd.ExecuteScalar
                     If cntRec > 0 Then
-                        ' The three ? markers take the key from n_ДобавитьПараметры. Format
-                        ' arguments 0–2 only fill positions so that {3}–{11} pick the figures.
-                        ' Commas are swapped for dots because the decimal text follows the current
-                        ' culture, and the SQL literal needs a dot.
+                        ' Площади подставляются в текст запроса с точкой вместо запятой
                         cmd.CommandText = String.Format(SQLUpdate, codeSub, cmb_Лесничество.SelectedValue, txt_LesUc.Text, Replace(Sqr_r1_, ",", "."), Replace(Sqr_r2_, ",", "."), Replace(Sqr_r3_, ",", "."), Replace(Sqr_g_, ",", "."), Replace(Sqr_gi_, ",", "."), Replace(Sqr_dg_, ",", "."), Replace(Sqr_da_, ",", "."), Replace(Sqr_dk_, ",", "."), Replace(Sqr_act_, ",", "."))
                     Else
                         cmd.CommandText = String.Format(SQLInsert, codeSub, cmb_Лесничество.SelectedValue, txt_LesUc.Text, Replace(Sqr_r1_, ",", "."), Replace(Sqr_r2_, ",", "."), Replace(Sqr_r3_, ",", "."), Replace(Sqr_g_, ",", "."), Replace(Sqr_gi_, ",", "."), Replace(Sqr_dg_, ",", "."), Replace(Sqr_da_, ",", "."), Replace(Sqr_dk_, ",", "."), Replace(Sqr_act_, ",", "."))
@@ -356,8 +327,6 @@ Public Class frmВводТаксации
                     cmd.ExecuteNonQuery()
                     tr.Commit()
                 Catch ex As Exception
-                    ' Any failure rolls back, so neither a partial insert nor a partial update is
-                    ' left behind.
                     tr.Rollback()
                     Return "Ошибка при обновлении данных: " & vbCrLf & ex.Message.ToString
                 Finally
@@ -380,19 +349,15 @@ Public Class frmВводТаксации
     End Sub
 
     Private Sub txt_Category_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txt_Glaz.KeyPress, txt_GlazIz.KeyPress, txt_Act.KeyPress, txt_Desh_kosmo.KeyPress, txt_Desh_aero.KeyPress, txt_Desh_glaz.KeyPress, txt_Category3.KeyPress, txt_Category2.KeyPress, txt_Category1.KeyPress, txt_Category.KeyPress
-        ' Only digits, comma (44), Enter (13) and Backspace (8) pass. A dot is blocked, so
-        ' decimals must be typed with a comma.
+        ' Только цифры, запятая, Enter и Backspace
         If (Asc(e.KeyChar) <> 44) AndAlso (Asc(e.KeyChar) <> 13) AndAlso (Asc(e.KeyChar) <> 8) AndAlso Not IsNumeric(e.KeyChar) Then
             e.Handled = True
         End If
         Dim x As Decimal = 0
-        ' KeyPress fires before the key reaches the box, so this measures the text as it was
-        ' before the key. For example, "12,345" still accepts a fourth decimal.
         If sender.Text <> "" AndAlso IsNumeric(sender.Text) Then
             x = CDec(sender.Text) - Int(CDec(sender.Text))
         End If
-        ' For "12,3456" the fractional part trims to "0,3456", which is 6 characters. From then on
-        ' only Backspace gets through, and that applies wherever the caret is.
+        ' Не более четырёх знаков после запятой
         If Len(Trim(x)) >= 6 And e.KeyChar <> "{DEL}" And (Len(Trim(x)) >= 6 And e.KeyChar <> vbBack) Then
             e.Handled = True
         End If
@@ -400,8 +365,7 @@ Public Class frmВводТаксации
 
     Private Sub txt_Category1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txt_Desh_kosmo.KeyDown, txt_Desh_aero.KeyDown, txt_Desh_glaz.KeyDown, txt_Act.KeyDown, txt_GlazIz.KeyDown, txt_Glaz.KeyDown, txt_Category3.KeyDown, txt_Category2.KeyDown, txt_Category1.KeyDown, btn_Save.KeyDown
         If e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Down Or e.KeyCode = Keys.Right Then
-            ' Enter, Down and Right move focus forward in tab order and wrap around. Disabled
-            ' total boxes with TabStop off are skipped.
+            ' Переход к следующему полю
             Me.SelectNextControl(Me.ActiveControl, True, True, True, True)
         End If
     End Sub

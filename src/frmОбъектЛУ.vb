@@ -23,7 +23,6 @@ Partial Public Class frmОбъектЛУ
 
 
   Private Sub frmОбъектЛУ_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-    ' Shown again in the Closed handler and in the Catch below.
     frmTaxation.Hide()
     Me.Cursor = Cursors.WaitCursor
 
@@ -35,9 +34,6 @@ Partial Public Class frmОбъектЛУ
       m_ОбновлениеСписковСубЛесн(cmb_Лесничество, "")
       ''ограничения на выбор даты
       datepicker_1.MinDate = New Date(1950, 12, 1)
-      ' IIf evaluates both branches, so CInt(Параметры.codeYear) runs even when it equals the
-      ' current year, and a non-numeric value lands in the Catch. For any other reporting year the
-      ' cap is 31 December of that year; otherwise it is the current moment.
       datepicker_1.MaxDate = IIf(Параметры.codeYear <> Year(Now).ToString, New Date(CInt(Параметры.codeYear), 12, 31), Now)
       ''
       datepicker_2.MinDate = New Date(1950, 12, 1)
@@ -46,12 +42,10 @@ Partial Public Class frmОбъектЛУ
       ''вставка значений при редактировании
       If modeЛУ_ = "edit" Then
         cmb_Лесничество.SelectedValue = cdЛесничества
-        ' Forestry and site make up the key matched by crtWhere, so they stay locked in edit mode.
+        ' ключ записи при редактировании не меняется
         cmb_Лесничество.Enabled = False
         txt_LesUc.Text = LesUc
         txt_LesUc.Enabled = False
-        ' The limits above are set first, because a value outside MinDate..MaxDate throws and the
-        ' Catch then disposes the form.
         datepicker_1.Value = Dat_1
         datepicker_2.Value = Dat_2
         ''разрешение на ввод Учлеса при добавлении новой записи
@@ -90,8 +84,6 @@ Partial Public Class frmОбъектЛУ
   Private Function m_Save() As String
     '(подготовка SQL запросов) Обновление - ОбъектыЛУ
     Dim crtWhere As String = "WHERE КодСубъектаРФ='{0}' AND КодЛесничества='{1}'  AND ЛеснойУчасток=?"
-    ' Placeholder {2} is filled but never used; the site name goes in through the single ?
-    ' parameter, so each of these three queries must keep exactly one ?.
     Dim sqlInsrt As String = "INSERT INTO Данные_18ГЛР_2_ОбъектыЛУ (КодСубъектаРФ, КодЛесничества, ЛеснойУчасток, ГодТаксации, ДатаДокументации) VALUES('{0}', '{1}', ?, '{3}', {4})"
     Dim sqlUpdt As String = "UPDATE Данные_18ГЛР_2_ОбъектыЛУ SET  ГодТаксации='{3}', ДатаДокументации={4} " + crtWhere
     Dim sqlCount As String = "SELECT Count(*) FROM Данные_18ГЛР_2_ОбъектыЛУ " + crtWhere
@@ -104,8 +96,7 @@ Partial Public Class frmОбъектЛУ
         Return "Поле ""участковое лесничество/ лесной участок"" не может быть пустым!!!"
       End If
 
-      ' Equal years pass; only documentation dated in a year earlier than the inventory year is
-      ' refused.
+      'проверка: год документации не раньше года лесоустройства
       If Year(datepicker_1.Value) > Year(datepicker_2.Value) Then
         MsgBox("Год введения в действие материалов лесоустройства не должен быть меньше года проведения лесоустройства!!!")
         Return "Год введения в действие материалов лесоустройства не должен быть меньше года проведения лесоустройства!!!"
@@ -118,8 +109,7 @@ Partial Public Class frmОбъектЛУ
         Dim cmd As New OleDbCommand
         cmd.Connection = conn
         cmd.Transaction = tran
-        ' Added once and reused for the count and then for the insert or update, because OLE DB
-        ' binds parameters by position, not by name.
+        ' лесной участок — параметр ? во всех трёх запросах
         cmd.Parameters.AddWithValue("ЛеснойУчасток", txt_LesUc.Text.ToString)
 
         Try
@@ -129,8 +119,6 @@ Partial Public Class frmОбъектЛУ
           If Rez_Count > 0 Then
             'предупреждаем о перезаписи, если передумал то выходим
             If MessageBox.Show("Вы уверены, что хотите внести изменения в данные?", "Изменения", MessageBoxButtons.YesNo) = Windows.Forms.DialogResult.No Then
-              ' Leaves without a commit; the transaction ends when the Using block closes the
-              ' connection.
               Return "ПередумалПересохранять"
             End If
             'форминуем запрос для перезаписи
