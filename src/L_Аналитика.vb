@@ -659,11 +659,6 @@ Module L_Аналитика
                     rdr.Close()
 
                     ' Постановка итого
-                    mySQL = "SELECT Данные_18ГЛР_1_ПлощадьЛесн.КодСубъектаРФ, Данные_18ГЛР_1_ПлощадьЛесн.КодЛесничества, " + _
-                        "Данные_18ГЛР_1_ПлощадьЛесн.ПлощадьЛУ + Данные_18ГЛР_1_ПлощадьЛесн.ПлощадьНеЛУ as SqrAll, " + _
-                        "Данные_18ГЛР_1_ПлощадьЛесн.ПлощадьНеЛУ " + _
-                        "FROM Данные_18ГЛР_1_ПлощадьЛесн " + _
-                         "WHERE (((Данные_18ГЛР_1_ПлощадьЛесн.КодСубъектаРФ)='" & codeSub & "') AND ((Данные_18ГЛР_1_ПлощадьЛесн.КодЛесничества)='" & cdLes & "'));"
                     myWS.cells(9, 6).value = Кавычки(frmГлавная.cmbox_Субъект.Text)
                     myWS.cells(11, 6).value = NameLes
                     ' Area query for the current forestry only. Column 2 of the result, the total
@@ -1754,9 +1749,7 @@ Module L_Аналитика
                     Next
 
                     ' Выделение первого листа в скоросшивателе
-                    Dim myWS2 As Object = myApp.ActiveWorkbook.Sheets(nameListList2(0))
-                    ' Selecting the first sheet before saving makes the file open on Аренда.
-                    myWS2.select
+                    myApp.ActiveWorkbook.Sheets(nameListList2(0)).select
 
                     L_Выполнение_ПБ.LabelFile.Text = "Сохранение файла Форма 6-ОИП_Свод_" & SSub & "_" & codeSub & ".xlsx"
 
