@@ -804,7 +804,7 @@ Module m_Functions
         Try
             ' Truncates the load protocol at the start of each run. All later writes append to it.
             WriterTXT(fileProtocol, "", False) 'Очищаем файл
-            ' Only files ending in ".mdb" or ".dat" are taken, in any case, as in the form's list.
+            ' Файлы обмена .mdb и .dat (расширение в любом регистре), как в списке формы
             Dim files As List(Of String) = System.IO.Directory.EnumerateFiles(Application.StartupPath & "\Загрузка").Where(Function([file] As String) [file].ToLower().EndsWith(".mdb") Or [file].ToLower().EndsWith(".dat")).ToList()
 
             If files.Count = 0 Then
@@ -966,8 +966,7 @@ Module m_Functions
         Catch ex As Exception
             MsgBox("Ошибка Импорт: " & vbCrLf & ex.Message, MsgBoxStyle.Exclamation, "Oшибка")
         Finally
-            ' This block also runs after the early Exit Sub paths above; their text is shown
-            ' instead of the summary.
+            ' Выполняется и после досрочного выхода: тогда показывается его текст, а не итог
             If res.Length > 0 Then
                 MsgBox(res, MsgBoxStyle.Information, "Импорт")
             ElseIf notCatch_ Then
